@@ -53,13 +53,13 @@ Public Class frmFilter
                     ' The companion outputs sit in the same folder with a prefix on the file name
                     ' only. For example, C:\out\list.csv gives C:\out\Block_list.csv and
                     ' C:\out\Error_list.csv.
-                    blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                    errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                    blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                    errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                 ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
                     dtype = "Excel"
                     ext = str.Substring(str.LastIndexOf(".") + 1).ToLower
-                    blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                    errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                    blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                    errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                 Else
                     MsgBox("Invalid File Type", , "FileType")
                 End If

@@ -56,16 +56,16 @@ Public Class frmFilterMulti2Columns
 
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or _
                str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
-                        ' "Block_" goes right after the last backslash, so C:\out\list.csv gives
+                        ' "Block_" goes right after the last path separator, so C:\out\list.csv gives
                         ' C:\out\Block_list.csv. Text output gets no All_ file.
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
                         dtype = "Text"
                     ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or _
                     str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
                         ' C:\out\list.xlsx gives C:\out\All_list.xlsx, the colour-coded copy that
                         ' holds every row.
-                        allfile = str.Insert(str.LastIndexOf("\") + 1, "All_")
+                        allfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "All_")
                         ' ext picks the matching template in both readers and is set only for
                         ' Excel output.
                         ext = str.Substring(str.LastIndexOf(".") + 1).ToLower

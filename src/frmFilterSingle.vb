@@ -44,18 +44,18 @@ Public Class frmFilterSingle
                 Try
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
                         dtype = "Text"
-                        ' The prefix goes after the last backslash, so "C:\out\list.txt" gives
+                        ' The prefix goes after the last path separator, so "C:\out\list.txt" gives
                         ' "C:\out\Block_list.txt". All three outputs share one folder and one
                         ' extension.
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                        errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                        errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                     ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
                         dtype = "Excel"
                         ' ext is set only for a spreadsheet destination. It chooses which template
                         ' gets copied.
                         ext = str.Substring(str.LastIndexOf(".") + 1).ToLower
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                        errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                        errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                     Else
                         MsgBox("Invalid File Type", MsgBoxStyle.OkOnly, "FileType")
                     End If

@@ -48,15 +48,15 @@ Public Class frmFilterSingleWithInfo
                         ' The block and error files sit next to the chosen file with a prefix on
                         ' the name. For example "C:\out\result.xlsx" gives
                         ' "C:\out\Block_result.xlsx" and "C:\out\Error_result.xlsx".
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                        errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                        errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                     ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
                         dtype = "Excel"
                         ' ext is set only for Excel output. It picks which template file is
                         ' copied.
                         ext = str.Substring(str.LastIndexOf(".") + 1).ToLower
-                        blockfile = str.Insert(str.LastIndexOf("\") + 1, "Block_")
-                        errorfile = str.Insert(str.LastIndexOf("\") + 1, "Error_")
+                        blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
+                        errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                     Else
                         MsgBox("Invalid File Type", vbOKOnly, "FileType")
                     End If

@@ -1,0 +1,45 @@
+Imports System.Reflection
+''' <summary>
+''' Answers the modal windows that a job shows, so that no test hangs on one: it keeps the text of
+''' each message box and closes it (Yes, or OK, unless an answer is queued), and types the next
+''' queued path into a file dialog.
+''' </summary>
+Public Module Modal
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of DialogResult)
+    Public ReadOnly Files As New Queue(Of String)
+
+    Public Sub Run(ByVal job As Action)
+        Messages.Clear()
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, AddressOf Answer
+            timer.Start()
+            job()
+        End Using
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each box As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not box.Visible Then Continue For
+            If box.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(Field(box, "msgbox_text"))
+                Dim yesNo As Boolean = Field(box, "msgbox_buttons") = MessageBoxButtons.YesNo
+                box.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(yesNo, DialogResult.Yes, DialogResult.OK))
+            ElseIf TypeOf Field(box, "owner") Is FileDialog Then
+                Dim dialog As FileDialog = Field(box, "owner")
+                Field(dialog, "fileNameComboBox").Text = Files.Dequeue()
+                Field(dialog, "openSaveButton").PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Function Field(ByVal target As Object, ByVal name As String) As Object
+        Dim type As Type = target.GetType()
+        While type IsNot Nothing
+            Dim found As FieldInfo = type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
+            If found IsNot Nothing Then Return found.GetValue(target)
+            type = type.BaseType
+        End While
+        Return Nothing
+    End Function
+End Module

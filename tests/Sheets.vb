@@ -1,0 +1,31 @@
+Imports NPOI.SS.UserModel
+''' <summary>
+''' Writes a test's source workbook and reads back what a job wrote, through NPOI.
+''' </summary>
+Public Module Sheets
+    Public Sub WriteSheet(ByVal file As String, ParamArray rows As Object()())
+        Dim book As IWorkbook = If(file.EndsWith(".xlsx"), New NPOI.XSSF.UserModel.XSSFWorkbook(), New NPOI.HSSF.UserModel.HSSFWorkbook())
+        Dim sheet = book.CreateSheet("Sheet1")
+        For r = 0 To rows.Length - 1
+            Dim row = sheet.CreateRow(r)
+            For c = 0 To rows(r).Length - 1
+                If TypeOf rows(r)(c) Is Double Then row.CreateCell(c).SetCellValue(CDbl(rows(r)(c))) Else row.CreateCell(c).SetCellValue(CStr(rows(r)(c)))
+            Next
+        Next
+        Using stream As New FileStream(file, FileMode.Create)
+            book.Write(stream)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Each row of the first sheet as its cells' text, joined by commas.
+    ''' </summary>
+    Public Function ReadSheet(ByVal file As String) As String()
+        Using stream As New FileStream(file, FileMode.Open, FileAccess.Read)
+            Dim sheet = WorkbookFactory.Create(stream).GetSheetAt(0)
+            Dim format As New DataFormatter()
+            Return Enumerable.Range(0, sheet.LastRowNum + 1).Select(
+                Function(r) If(sheet.GetRow(r) Is Nothing, "", String.Join(",", sheet.GetRow(r).Cells.Select(Function(c) format.FormatCellValue(c))))).ToArray()
+        End Using
+    End Function
+End Module
