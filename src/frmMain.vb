@@ -110,51 +110,9 @@ Public Class frmMain
         Group = New frmGroup
         Group.Show()
     End Sub
-    Private Sub contacttool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Contacts = New frmAddContacts
-        Contacts.Show()
-    End Sub
     Private Sub mnucontactinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         CheckGr = New frmCheckGroup
         CheckGr.Show()
-    End Sub
-
-    Private Sub mnufromfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DeleteFile = New frmDeleteFile
-        DeleteFile.Show()
-    End Sub
-    Private Sub mnusingle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DeleteNo = New frmDelete
-        DeleteNo.Show()
-    End Sub
-
-    Private Sub mnuentry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Entry = New frmEntry
-        Entry.Show()
-    End Sub
-
-    Private Sub mnubatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Settings = New frmBatchSetting
-        Settings.Show()
-    End Sub
-
-    Private Sub mnuincreament_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        UpdateEntry = New frmIncremental
-        UpdateEntry.Show()
-    End Sub
-    Private Sub mnuvoicecheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CheckVoice = New frmVoiceCheck
-        CheckVoice.Show()
-    End Sub
-
-    Private Sub mnuvoicesingle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DeleteVoice = New frmDeleteVoice
-        DeleteVoice.Show()
-    End Sub
-
-    Private Sub mnuvoicefile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DeleteVoiceFile = New frmDeleteVoiceFile
-        DeleteVoiceFile.Show()
     End Sub
 
     Private Sub mnusearchBlockno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -162,29 +120,9 @@ Public Class frmMain
         SearchInfo.Show()
     End Sub
 
-    Private Sub mnuvoicesearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SearchVoice = New frmSearchVoice
-        SearchVoice.Show()
-    End Sub
-
     Private Sub mnuFilBlockNoMulti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilBlockNoMulti.Click
         Filter = New frmFilter
         Filter.Show()
-    End Sub
-
-    Private Sub mnuFilVoice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilVoice.Click
-        FilterVoiceSingle = New frmFilterVoiceSingle
-        FilterVoiceSingle.Show()
-    End Sub
-
-    Private Sub mnuFilVoiceMulti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FilterVoice = New frmFilterVoice
-        FilterVoice.Show()
-    End Sub
-
-    Private Sub mnucopygroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CopyGroup = New frmCopyGroup
-        CopyGroup.Show()
     End Sub
 
     Private Sub mnumobseries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -211,29 +149,9 @@ Public Class frmMain
         ProcessCSV.Show()
     End Sub
 
-    Private Sub mnuFilFromGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FilterGroup = New frmFilterGroup
-        FilterGroup.Show()
-    End Sub
-
-    Private Sub mnuFilFromGroupMulti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FilterGroupMulti = New frmFilterGroupMulti
-        FilterGroupMulti.Show()
-    End Sub
-
-    Private Sub mnugroupcount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        GroupCount = New frmGroupCount
-        GroupCount.Show()
-    End Sub
-
     Private Sub mnuprocessservice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ProcessCSVService = New frmReadTraiCSVService
         ProcessCSVService.Show()
-    End Sub
-
-    Private Sub mnuincrementservice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        UpdateEntryService = New frmIncrementalService
-        UpdateEntryService.Show()
     End Sub
 
     Private Sub mnusercontactpart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -246,11 +164,6 @@ Public Class frmMain
         UpdateEntryFast.Show()
     End Sub
 
-    Private Sub frmIncrFastService_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        UpdateEntryServiceFast = New frmIncrementalServiceFast
-        UpdateEntryServiceFast.Show()
-    End Sub
-
     Private Sub mnublockmob_land_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnublockmob_land.Click
         FilterMulti2Col = New frmFilterMulti2Columns
         FilterMulti2Col.Show()
@@ -259,11 +172,6 @@ Public Class frmMain
     Private Sub mnublocknoinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FilterSingleInfo = New frmFilterSingleWithInfo
         FilterSingleInfo.Show()
-    End Sub
-
-    Private Sub mnublocknoinfomulti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FilterMultiInfo = frmFilterWithInfo
-        FilterMultiInfo.Show()
     End Sub
 
 End Class
