@@ -25,13 +25,24 @@ Partial Class frmMain
         Me.mnuNDNCEntry = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuprocess = New System.Windows.Forms.ToolStripMenuItem
         Me.frmIncrFast = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuprocessservice = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuFilter = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuFilBlockno = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuFilBlockNoMulti = New System.Windows.Forms.ToolStripMenuItem
         Me.mnublockmob_land = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuFilVoice = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuFilBlockNoCat = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnublocknoinfo = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuFilFilter = New System.Windows.Forms.ToolStripMenuItem
         Me.mnumobile = New System.Windows.Forms.ToolStripMenuItem
         Me.mnucheck = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnusearchBlockno = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnumobseries = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnugroup = New System.Windows.Forms.ToolStripMenuItem
+        Me.grouptool = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnucontactinfo = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuservicecontacts = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnusercontactpart = New System.Windows.Forms.ToolStripMenuItem
         Me.mnucount = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuregister = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuunregister = New System.Windows.Forms.ToolStripMenuItem
@@ -50,7 +61,7 @@ Partial Class frmMain
         'MenuStrip
         '
         Me.MenuStrip.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNDNCEntry, Me.mnuFilter, Me.mnumobile, Me.mnucount, Me.mnuregister, Me.mnuunregister, Me.mnuaboutus, Me.mnuexit})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNDNCEntry, Me.mnuFilter, Me.mnumobile, Me.mnugroup, Me.mnucount, Me.mnuregister, Me.mnuunregister, Me.mnuaboutus, Me.mnuexit})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
         Me.MenuStrip.Size = New System.Drawing.Size(799, 24)
@@ -59,7 +70,7 @@ Partial Class frmMain
         '
         'mnuNDNCEntry
         '
-        Me.mnuNDNCEntry.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuprocess, Me.frmIncrFast})
+        Me.mnuNDNCEntry.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuprocess, Me.frmIncrFast, Me.mnuprocessservice})
         Me.mnuNDNCEntry.ForeColor = System.Drawing.Color.BlueViolet
         Me.mnuNDNCEntry.Name = "mnuNDNCEntry"
         Me.mnuNDNCEntry.Size = New System.Drawing.Size(56, 20)
@@ -79,9 +90,16 @@ Partial Class frmMain
         Me.frmIncrFast.Size = New System.Drawing.Size(185, 22)
         Me.frmIncrFast.Text = "Incremental - Fast"
         '
+        'mnuprocessservice
+        '
+        Me.mnuprocessservice.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnuprocessservice.Name = "mnuprocessservice"
+        Me.mnuprocessservice.Size = New System.Drawing.Size(362, 22)
+        Me.mnuprocessservice.Text = "Process TRAI CSV according to Service Area Code"
+        '
         'mnuFilter
         '
-        Me.mnuFilter.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFilBlockno, Me.mnuFilBlockNoMulti, Me.mnublockmob_land, Me.mnuFilVoice})
+        Me.mnuFilter.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFilBlockno, Me.mnuFilBlockNoMulti, Me.mnublockmob_land, Me.mnuFilVoice, Me.mnuFilBlockNoCat, Me.mnublocknoinfo, Me.mnuFilFilter})
         Me.mnuFilter.ForeColor = System.Drawing.Color.BlueViolet
         Me.mnuFilter.Name = "mnuFilter"
         Me.mnuFilter.Size = New System.Drawing.Size(49, 20)
@@ -116,9 +134,30 @@ Partial Class frmMain
         Me.mnuFilVoice.Text = "Allowed Voice Calls"
         Me.mnuFilVoice.Visible = False
         '
+        'mnuFilBlockNoCat
+        '
+        Me.mnuFilBlockNoCat.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnuFilBlockNoCat.Name = "mnuFilBlockNoCat"
+        Me.mnuFilBlockNoCat.Size = New System.Drawing.Size(362, 22)
+        Me.mnuFilBlockNoCat.Text = "Filter with Category"
+        '
+        'mnublocknoinfo
+        '
+        Me.mnublocknoinfo.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnublocknoinfo.Name = "mnublocknoinfo"
+        Me.mnublocknoinfo.Size = New System.Drawing.Size(362, 22)
+        Me.mnublocknoinfo.Text = "Filter Block Numbers with Series Info"
+        '
+        'mnuFilFilter
+        '
+        Me.mnuFilFilter.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnuFilFilter.Name = "mnuFilFilter"
+        Me.mnuFilFilter.Size = New System.Drawing.Size(362, 22)
+        Me.mnuFilFilter.Text = "Filter Folder"
+        '
         'mnumobile
         '
-        Me.mnumobile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnucheck})
+        Me.mnumobile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnucheck, Me.mnusearchBlockno, Me.mnumobseries})
         Me.mnumobile.ForeColor = System.Drawing.Color.BlueViolet
         Me.mnumobile.Name = "mnumobile"
         Me.mnumobile.Size = New System.Drawing.Size(75, 20)
@@ -130,6 +169,56 @@ Partial Class frmMain
         Me.mnucheck.Name = "mnucheck"
         Me.mnucheck.Size = New System.Drawing.Size(110, 22)
         Me.mnucheck.Text = "Check"
+        '
+        'mnusearchBlockno
+        '
+        Me.mnusearchBlockno.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnusearchBlockno.Name = "mnusearchBlockno"
+        Me.mnusearchBlockno.Size = New System.Drawing.Size(300, 22)
+        Me.mnusearchBlockno.Text = "Search -- Block Numbers With Category"
+        '
+        'mnumobseries
+        '
+        Me.mnumobseries.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnumobseries.Name = "mnumobseries"
+        Me.mnumobseries.Size = New System.Drawing.Size(300, 22)
+        Me.mnumobseries.Text = "Mobile Series"
+        '
+        'mnugroup
+        '
+        Me.mnugroup.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.grouptool, Me.mnucontactinfo, Me.mnuservicecontacts, Me.mnusercontactpart})
+        Me.mnugroup.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnugroup.Name = "mnugroup"
+        Me.mnugroup.Size = New System.Drawing.Size(55, 20)
+        Me.mnugroup.Text = "Group"
+        '
+        'grouptool
+        '
+        Me.grouptool.ForeColor = System.Drawing.Color.BlueViolet
+        Me.grouptool.Name = "grouptool"
+        Me.grouptool.Size = New System.Drawing.Size(250, 22)
+        Me.grouptool.Text = "Group Master"
+        '
+        'mnucontactinfo
+        '
+        Me.mnucontactinfo.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnucontactinfo.Name = "mnucontactinfo"
+        Me.mnucontactinfo.Size = New System.Drawing.Size(250, 22)
+        Me.mnucontactinfo.Text = "Contacts Information"
+        '
+        'mnuservicecontacts
+        '
+        Me.mnuservicecontacts.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnuservicecontacts.Name = "mnuservicecontacts"
+        Me.mnuservicecontacts.Size = New System.Drawing.Size(250, 22)
+        Me.mnuservicecontacts.Text = "Contacts - Service Area"
+        '
+        'mnusercontactpart
+        '
+        Me.mnusercontactpart.ForeColor = System.Drawing.Color.BlueViolet
+        Me.mnusercontactpart.Name = "mnusercontactpart"
+        Me.mnusercontactpart.Size = New System.Drawing.Size(250, 22)
+        Me.mnusercontactpart.Text = "Contacts - Service Area - Part"
         '
         'mnucount
         '
@@ -252,4 +341,15 @@ Partial Class frmMain
     Friend WithEvents mnuprocess As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents frmIncrFast As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnublockmob_land As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuprocessservice As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilBlockNoCat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnublocknoinfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnusearchBlockno As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnumobseries As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnugroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grouptool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnucontactinfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuservicecontacts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnusercontactpart As System.Windows.Forms.ToolStripMenuItem
 End Class

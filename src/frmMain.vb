@@ -88,7 +88,7 @@ Public Class frmMain
         FilterSingle = New frmFilterSingle
         FilterSingle.Show()
     End Sub
-    Private Sub mnuFilFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuFilFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilFilter.Click
         FilterFolder = New frmFilterFiles
         FilterFolder.Show()
     End Sub
@@ -101,21 +101,21 @@ Public Class frmMain
         RecCount.Show()
     End Sub
 
-    Private Sub mnuFilBlockNoCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuFilBlockNoCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilBlockNoCat.Click
         FilterCat = New frmFilterwithCat
         FilterCat.Show()
     End Sub
 
-    Private Sub grouptool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grouptool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grouptool.Click
         Group = New frmGroup
         Group.Show()
     End Sub
-    Private Sub mnucontactinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnucontactinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnucontactinfo.Click
         CheckGr = New frmCheckGroup
         CheckGr.Show()
     End Sub
 
-    Private Sub mnusearchBlockno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnusearchBlockno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnusearchBlockno.Click
         SearchInfo = New frmSearch
         SearchInfo.Show()
     End Sub
@@ -125,12 +125,12 @@ Public Class frmMain
         Filter.Show()
     End Sub
 
-    Private Sub mnumobseries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnumobseries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnumobseries.Click
         MobileSeries = New frmMobileSeries
         MobileSeries.Show()
     End Sub
 
-    Private Sub mnuservicecontacts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuservicecontacts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuservicecontacts.Click
         ServiceAreaContacts = New frmContactSearch
         ServiceAreaContacts.Show()
     End Sub
@@ -149,12 +149,12 @@ Public Class frmMain
         ProcessCSV.Show()
     End Sub
 
-    Private Sub mnuprocessservice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuprocessservice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuprocessservice.Click
         ProcessCSVService = New frmReadTraiCSVService
         ProcessCSVService.Show()
     End Sub
 
-    Private Sub mnusercontactpart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnusercontactpart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnusercontactpart.Click
         ServiceAreaContactsPart = New frmContactSearch1
         ServiceAreaContactsPart.Show()
     End Sub
@@ -169,7 +169,7 @@ Public Class frmMain
         FilterMulti2Col.Show()
     End Sub
 
-    Private Sub mnublocknoinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnublocknoinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnublocknoinfo.Click
         FilterSingleInfo = New frmFilterSingleWithInfo
         FilterSingleInfo.Show()
     End Sub
