@@ -245,12 +245,20 @@ Public Class frmFilter
                             Next
                             row = row + 1
                         Else
-                            xlsheet3.Range("A" & irow).Value = str
+                            sinno = 65
+                            For i = 0 To j
+                                xlsheet3.Range(Chr(sinno) & irow).Value = temp1(i)
+                                sinno = sinno + 1
+                            Next
                             irow = irow + 1
                         End If
                         dr.Close()
                     Else
-                        xlsheet4.Range("A" & erow).Value = str
+                        sinno = 65
+                        For i = 0 To j
+                            xlsheet4.Range(Chr(sinno) & erow).Value = temp1(i)
+                            sinno = sinno + 1
+                        Next
                         erow = erow + 1
                     End If
                     col = col + 1

@@ -546,9 +546,9 @@ Public Class frmFilterMulti2Columns
                     ElseIf first = True And second = True Then
                         swt1.WriteLine(strsub)
                     ElseIf first = False And second = True Then
-                        For index = 1 To row
+                        For index = 1 To row + 1
                             If Asc(cmbto2.Text) - 65 <> index - 1 Then
-                                If index = row Then
+                                If index = row + 1 Then
                                     swt.Write(buffer(index - 1))
                                 Else
                                     swt.Write(buffer(index - 1) + ",")
@@ -559,9 +559,9 @@ Public Class frmFilterMulti2Columns
                         Next
                         swt.Write(vbNewLine)
                     ElseIf first = True And second = False Then
-                        For index = 1 To row
+                        For index = 1 To row + 1
                             If Asc(cmbto1.Text) - 65 <> index - 1 Then
-                                If index = row Then
+                                If index = row + 1 Then
                                     swt.Write(buffer(index - 1))
                                 Else
                                     swt.Write(buffer(index - 1) + ",")

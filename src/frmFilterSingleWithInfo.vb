@@ -133,6 +133,7 @@ Public Class frmFilterSingleWithInfo
                     com.Parameters.AddWithValue("@mobileno", str)
                     dr = com.ExecuteReader
                     If dr.Read = False Then
+                        dr.Close()
                         newstr = str
                         ' Series info is matched on the first four characters of the number. For
                         ' example "9876543210" is looked up as SeriesNo "9876".
@@ -209,6 +210,7 @@ Public Class frmFilterSingleWithInfo
                     com.Parameters.AddWithValue("@mobileno", str)
                     dr = com.ExecuteReader
                     If dr.Read = False Then
+                        dr.Close()
                         xlsheet1.Range("A" & row1).Value = str
                         com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
                         com1.Parameters.AddWithValue("@mobileno", str)
@@ -305,6 +307,7 @@ Public Class frmFilterSingleWithInfo
                         com.Parameters.AddWithValue("@mobileno", str)
                         dr = com.ExecuteReader
                         If dr.Read = False Then
+                            dr.Close()
                             newstr = str
                             com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
                             com1.Parameters.AddWithValue("@mobileno", str)
@@ -371,6 +374,7 @@ Public Class frmFilterSingleWithInfo
                     com.Parameters.AddWithValue("@mobileno", str)
                     dr = com.ExecuteReader
                     If dr.Read = False Then
+                        dr.Close()
                         ' In this method row2 is the next row of the allowed sheet.
                         xlsheet1.Range("A" & row2).Value = str
                         com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)

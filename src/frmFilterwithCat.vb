@@ -140,6 +140,7 @@ Public Class frmFilterwithCat
                     dr1 = com1.ExecuteReader
                     If dr1.Read Then
                         w.WriteLine(str)
+                        dr1.Close()
                     Else
                         ' This reader is closed before the next query opens another reader on the
                         ' same connection.

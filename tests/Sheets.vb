@@ -18,14 +18,15 @@ Public Module Sheets
     End Sub
 
     ''' <summary>
-    ''' Each row of the first sheet as its cells' text, joined by commas.
+    ''' Each row of the first sheet as its cells' text joined by commas, empty cells at its end left out.
     ''' </summary>
     Public Function ReadSheet(ByVal file As String) As String()
         Using stream As New FileStream(file, FileMode.Open, FileAccess.Read)
             Dim sheet = WorkbookFactory.Create(stream).GetSheetAt(0)
             Dim format As New DataFormatter()
             Return Enumerable.Range(0, sheet.LastRowNum + 1).Select(
-                Function(r) If(sheet.GetRow(r) Is Nothing, "", String.Join(",", sheet.GetRow(r).Cells.Select(Function(c) format.FormatCellValue(c))))).ToArray()
+                Function(r) If(sheet.GetRow(r) Is Nothing, "", String.Join(",", Enumerable.Range(0, sheet.GetRow(r).LastCellNum).Select(
+                    Function(c) format.FormatCellValue(sheet.GetRow(r).GetCell(c)))).TrimEnd(","c))).ToArray()
         End Using
     End Function
 End Module

@@ -27,7 +27,10 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Workbook
         Private ReadOnly path As String
         Friend ReadOnly Book As IWorkbook
-        Friend ReadOnly Fonts As New Dictionary(Of Integer, ICellStyle)
+        ''' <summary>
+        ''' One style for each font colour used, keyed by the colour.
+        ''' </summary>
+        Friend ReadOnly Styles As New Dictionary(Of Integer, ICellStyle)
 
         Friend Sub New(ByVal filename As String)
             path = filename
@@ -86,49 +89,58 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Range(ByVal Cell1 As Object) As Range
             Get
-                Dim ref As New CellReference(CStr(Cell1))
-                Dim row As IRow = If(sheet.GetRow(ref.Row), sheet.CreateRow(ref.Row))
-                Return New Range(owner, If(row.GetCell(ref.Col), row.CreateCell(ref.Col)))
+                Return New Range(owner, sheet, New CellReference(CStr(Cell1)))
             End Get
         End Property
     End Class
 
     Public Class Range
-        Private ReadOnly cell As ICell
+        Private ReadOnly sheet As ISheet
+        Private ReadOnly address As CellReference
 
         Public ReadOnly Property Font As Font
 
-        Friend Sub New(ByVal book As Workbook, ByVal data As ICell)
-            cell = data
-            Font = New Font(book, data)
+        Friend Sub New(ByVal book As Workbook, ByVal data As ISheet, ByVal cell As CellReference)
+            sheet = data
+            address = cell
+            Font = New Font(book, Me)
         End Sub
+
+        ''' <summary>
+        ''' The cell, made when it is first written.
+        ''' </summary>
+        Friend Function Cell() As ICell
+            Dim row As IRow = If(sheet.GetRow(address.Row), sheet.CreateRow(address.Row))
+            Return If(row.GetCell(address.Col), row.CreateCell(address.Col))
+        End Function
 
         ''' <summary>
         ''' An empty cell reads as Nothing, a number as Double, text as String.
         ''' </summary>
         Public Property Value As Object
             Get
-                Dim type As CellType = If(cell.CellType = CellType.Formula, cell.CachedFormulaResultType, cell.CellType)
-                Select Case type
+                Dim found As ICell = sheet.GetRow(address.Row)?.GetCell(address.Col)
+                If found Is Nothing Then Return Nothing
+                Select Case If(found.CellType = CellType.Formula, found.CachedFormulaResultType, found.CellType)
                     Case CellType.Numeric
-                        Return cell.NumericCellValue
+                        Return found.NumericCellValue
                     Case CellType.String
-                        Return cell.StringCellValue
+                        Return found.StringCellValue
                     Case CellType.Boolean
-                        Return cell.BooleanCellValue
+                        Return found.BooleanCellValue
                     Case Else
                         Return Nothing
                 End Select
             End Get
             Set(ByVal v As Object)
                 If v Is Nothing OrElse TypeOf v Is DBNull Then
-                    cell.SetCellType(CellType.Blank)
+                    Cell().SetCellType(CellType.Blank)
                 ElseIf TypeOf v Is Boolean Then
-                    cell.SetCellValue(CBool(v))
+                    Cell().SetCellValue(CBool(v))
                 ElseIf TypeOf v Is String OrElse Not IsNumeric(v) Then
-                    cell.SetCellValue(CStr(v))
+                    Cell().SetCellValue(CStr(v))
                 Else
-                    cell.SetCellValue(CDbl(v))
+                    Cell().SetCellValue(CDbl(v))
                 End If
             End Set
         End Property
@@ -136,21 +148,20 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Font
         Private ReadOnly owner As Workbook
-        Private ReadOnly cell As ICell
+        Private ReadOnly range As Range
 
-        Friend Sub New(ByVal book As Workbook, ByVal data As ICell)
+        Friend Sub New(ByVal book As Workbook, ByVal cells As Range)
             owner = book
-            cell = data
+            range = cells
         End Sub
 
         ''' <summary>
-        ''' The colour as ColorTranslator.ToOle gives it (red in the low byte). Cells of one colour
-        ''' share one style.
+        ''' The colour as ColorTranslator.ToOle gives it, red in the low byte.
         ''' </summary>
         Public WriteOnly Property Color As Object
             Set(ByVal v As Object)
                 Dim ole As Integer = CInt(v)
-                If Not owner.Fonts.ContainsKey(ole) Then
+                If Not owner.Styles.ContainsKey(ole) Then
                     Dim rgb As Byte() = {CByte(ole And &HFF), CByte((ole >> 8) And &HFF), CByte((ole >> 16) And &HFF)}
                     Dim newFont As IFont = owner.Book.CreateFont()
                     If TypeOf newFont Is NPOI.XSSF.UserModel.XSSFFont Then
@@ -160,9 +171,9 @@ Namespace Microsoft.Office.Interop.Excel
                     End If
                     Dim style As ICellStyle = owner.Book.CreateCellStyle()
                     style.SetFont(newFont)
-                    owner.Fonts(ole) = style
+                    owner.Styles(ole) = style
                 End If
-                cell.CellStyle = owner.Fonts(ole)
+                range.Cell().CellStyle = owner.Styles(ole)
             End Set
         End Property
     End Class

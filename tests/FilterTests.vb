@@ -1,0 +1,105 @@
+Imports WellaNo
+''' <summary>
+''' The filter windows: each splits a source file's numbers into allowed, blocked and malformed
+''' outputs against the lists.
+''' </summary>
+Public Class FilterTests
+    Private Shared Sub Filter(ByVal form As Form, ByVal browse As Button, ByVal save As Button, ByVal start As Button, ByVal source As String, ByVal output As String)
+        Files.Enqueue(source)
+        Files.Enqueue(output)
+        Run(Sub()
+                form.Show()
+                browse.PerformClick()
+                save.PerformClick()
+                start.PerformClick()
+                form.Close()
+            End Sub)
+    End Sub
+
+    Private Shared Sub Block(ParamArray numbers As String())
+        Sql("truncate table blocknumbers", "insert into blocknumbers values ('" & String.Join("'), ('", numbers) & "')")
+    End Sub
+
+    <Fact>
+    Public Sub BlockNumbersFiltersATextFileIntoAllowedBlockedAndErrorFiles()
+        Block("9876543210")
+        Dim folder = NewFolder()
+        File.WriteAllLines(Path.Combine(folder, "in.txt"), {"9876543210", "9123456789", "12345"})
+        Dim form As New frmFilterSingle
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.txt"), Path.Combine(folder, "out.txt"))
+        Assert.Equal({"Mobileno", "9123456789"}, File.ReadAllLines(Path.Combine(folder, "out.txt")))
+        Assert.Equal({"Mobileno", "9876543210"}, File.ReadAllLines(Path.Combine(folder, "Block_out.txt")))
+        Assert.Equal({"Mobileno", "12345"}, File.ReadAllLines(Path.Combine(folder, "Error_out.txt")))
+        Assert.StartsWith("Filter Complete.", Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub BlockNumbersFiltersAnExcelFileIntoAllowedBlockedAndErrorWorkbooks()
+        Block("9876543210")
+        Dim folder = NewFolder()
+        WriteSheet(Path.Combine(folder, "in.xlsx"), {"Mobile"}, {9876543210.0}, {9123456789.0}, {"98765abc"})
+        Dim form As New frmFilterSingle
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xlsx"), Path.Combine(folder, "out.xlsx"))
+        Assert.Equal({"Mobile No", "9123456789"}, ReadSheet(Path.Combine(folder, "out.xlsx")))
+        Assert.Equal({"Mobile No", "9876543210"}, ReadSheet(Path.Combine(folder, "Block_out.xlsx")))
+        Assert.Equal({"Mobile No", "98765abc"}, ReadSheet(Path.Combine(folder, "Error_out.xlsx")))
+    End Sub
+
+    <Fact>
+    Public Sub MultiColumnWritesWholeRowsIntoTheAllowedBlockedAndErrorWorkbooks()
+        Block("9876543210")
+        Dim folder = NewFolder()
+        WriteSheet(Path.Combine(folder, "in.xls"), {"Name", "Mobile", "City"}, {"Ram", 9123456789.0, "Delhi"}, {"Sam", 9876543210.0, "Pune"}, {"Tom", "12345", "Agra"})
+        Dim form As New frmFilter
+        form.cmbto.Text = "B"
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xls"), Path.Combine(folder, "out.xls"))
+        Assert.Equal({"Name,Mobile,City", "Ram,9123456789,Delhi"}, ReadSheet(Path.Combine(folder, "out.xls")))
+        Assert.Equal({"Mobile No", "Sam,9876543210,Pune"}, ReadSheet(Path.Combine(folder, "Block_out.xls")))
+        Assert.Equal({"Mobile No", "Tom,12345,Agra"}, ReadSheet(Path.Combine(folder, "Error_out.xls")))
+    End Sub
+
+    <Fact>
+    Public Sub MobileAndLandlineKeepsEveryFieldOfARowWithOneNumberBlocked()
+        Block("9876543210", "9812345678")
+        Dim folder = NewFolder()
+        File.WriteAllLines(Path.Combine(folder, "in.csv"), {"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Sam,9876543210,9812345678", "Tom,9876543210,9000000002"})
+        Dim form As New frmFilterMulti2Columns
+        form.cmbto1.Text = "B"
+        form.cmbto2.Text = "C"
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.csv"), Path.Combine(folder, "out.csv"))
+        Assert.Equal({"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Tom,,9000000002"}, File.ReadAllLines(Path.Combine(folder, "out.csv")))
+        Assert.Equal({"Name,Mobile,Landline", "Sam,9876543210,9812345678"}, File.ReadAllLines(Path.Combine(folder, "Block_out.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub SeriesInfoAddsTheOperatorAndAreaOfEachAllowedNumber()
+        Block("9876543210")
+        Sql("truncate table seriesinfo", "insert into seriesinfo values ('9123','AT','DL')")
+        Dim folder = NewFolder()
+        File.WriteAllLines(Path.Combine(folder, "in.txt"), {"9123456789", "9812345678", "9876543210", "12345"})
+        WriteSheet(Path.Combine(folder, "in.xlsx"), {"Mobile"}, {9123456789.0}, {9812345678.0}, {9876543210.0}, {"12345"})
+        Dim form As New frmFilterSingleWithInfo
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.txt"), Path.Combine(folder, "out.txt"))
+        form = New frmFilterSingleWithInfo
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xlsx"), Path.Combine(folder, "out.xlsx"))
+        Assert.Equal({"Mobileno,Operator Code,Service Area Code", "9123456789,AT,DL", "9812345678,,"}, File.ReadAllLines(Path.Combine(folder, "out.txt")))
+        Assert.Equal({"Mobileno", "9876543210"}, File.ReadAllLines(Path.Combine(folder, "Block_out.txt")))
+        Assert.Equal({"Mobileno", "12345"}, File.ReadAllLines(Path.Combine(folder, "Error_out.txt")))
+        Assert.Equal({"Mobile No,Operator Code,Service Area Code", "9123456789,AT,DL", "9812345678"}, ReadSheet(Path.Combine(folder, "out.xlsx")))
+        Assert.Equal({"Mobile No", "9876543210"}, ReadSheet(Path.Combine(folder, "Block_out.xlsx")))
+        Assert.Equal({"Mobile No", "12345"}, ReadSheet(Path.Combine(folder, "Error_out.xlsx")))
+    End Sub
+
+    <Fact>
+    Public Sub CategoryKeepsBlockedNumbersOfTheChosenCategoriesAndUnblockedOnes()
+        Block("9876543210", "9812345678")
+        Sql("truncate table blocknoinfo", "insert into blocknoinfo values ('DL','9876543210','True','False','False','False','False','False','False','A','Mobile')")
+        Dim folder = NewFolder()
+        File.WriteAllLines(Path.Combine(folder, "in.txt"), {"Mobile", "9876543210", "9812345678", "9123456789"})
+        Dim form As New frmFilterwithCat
+        form.chkListbox.SetItemChecked(0, True)
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.txt"), Path.Combine(folder, "out.txt"))
+        Assert.Equal({"Mobile No", "9876543210", "9123456789"}, File.ReadAllLines(Path.Combine(folder, "out.txt")))
+        Assert.Equal({"Filter Complete."}, Messages)
+    End Sub
+End Class
