@@ -246,10 +246,16 @@ Public Class frmCheckGroup
         com.Parameters.AddWithValue("@groupname", Trim(cmbgroup.Text))
         com.CommandTimeout = 14400
         dr = com.ExecuteReader
+        Dim numbers As New List(Of String)
         Do While dr.Read = True
             ' The first column of select * is taken as the mobile number, the same as in
             ' WriteText.
-            data = dr(0)
+            numbers.Add(dr(0))
+        Loop
+        ' The group's reader is closed before the lookups, because the connection holds one open
+        ' reader at a time.
+        dr.Close()
+        For Each data In numbers
             totalno = totalno + 1
             com1 = New MySql.Data.MySqlClient.MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
             com1.Parameters.AddWithValue("@mobileno", data)
@@ -257,6 +263,7 @@ Public Class frmCheckGroup
             ' blocknoinfo is looked up only for numbers found in blocknumbers. So includenos never
             ' exceeds excludenos, and nonblocknos below is never negative.
             If dr1.Read = True Then
+                dr1.Close()
                 excludenos = excludenos + 1
                 com2 = New MySql.Data.MySqlClient.MySqlCommand("select * from blocknoinfo where mobileno=@mobileno ", con)
                 com2.Parameters.AddWithValue("@mobileno", data)
@@ -277,8 +284,7 @@ Public Class frmCheckGroup
                 blocknos = blocknos + 1
             End If
             dr2.Close()
-        Loop
-        dr.Close()
+        Next
         ' Worked example. With 100 contacts, 30 in blocknumbers, 10 of those also in blocknoinfo,
         ' and 5 in allowvoicecall, the message shows: 20 Block Numbers, 10 with Category, 70 Non
         ' Block Numbers, 5 Allow Voice Calls, 35 Registered and 65 Non Registered.
@@ -316,8 +322,8 @@ Public Class frmCheckGroup
             com.Parameters.AddWithValue("@groupname", Trim(cmbgroup.Text))
             com.CommandTimeout = 14400
             com.ExecuteNonQuery()
+            MsgBox("NDNC Records Deleted Successfully", MsgBoxStyle.OkOnly, "Delete")
         End If
-        MsgBox("NDNC Records Deleted Successfully", MsgBoxStyle.OkOnly, "Delete")
     End Sub
 
     Private Sub cmdexportndnc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdexportndnc.Click
@@ -720,6 +726,7 @@ Public Class frmCheckGroup
             Dim btnresult As String
             btnresult = MessageBox.Show("Really  want to Delete Partial Rows?", "Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If btnresult = vbNo Then
+                Panel1.Hide()
                 Exit Sub
             End If
         End If
@@ -1083,7 +1090,7 @@ Public Class frmCheckGroup
             End Try
         ElseIf rdoexportdelete.Checked = True Then
             Dim btnresult As String
-            btnresult = MessageBox.Show("Really  want to Delete Block Nos?", "Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            btnresult = MessageBox.Show("Really  want to Delete Registered Nos?", "Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If btnresult = vbYes Then
                 Try
                     SaveFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
@@ -1211,7 +1218,7 @@ Public Class frmCheckGroup
             End Try
         ElseIf rdoexportdelete.Checked = True Then
             Dim btnresult As String
-            btnresult = MessageBox.Show("Really  want to Delete Block Nos?", "Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            btnresult = MessageBox.Show("Really  want to Delete Non Registered Nos?", "Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If btnresult = vbYes Then
                 Try
                     SaveFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)

@@ -32,6 +32,7 @@ Partial Public Class frmContactSearch
         End If
         ' Builds a quoted, comma-separated list of the checked series, such as '9876','9812'. Each
         ' entry is matched against the first four characters of a number.
+        strsub = ""
         For Each o In chklstseries.CheckedIndices
             If strsub = "" Then
                 strsub = "'" & chklstseries.Items(o) & "'"

@@ -183,8 +183,8 @@ Partial Public Class frmContactSearch
             Exit Sub
         End If
         ' Each checked series is escaped, quoted and comma-joined for the SQL IN list. For
-        ' example, checking 9810 and 9811 gives '9810','9811'. The list is only appended to, never
-        ' reset, so it carries over between clicks.
+        ' example, checking 9810 and 9811 gives '9810','9811'.
+        strsub = ""
         For Each o In chklstseries.CheckedIndices
             If strsub = "" Then
                 strsub = "'" & MySqlHelper.EscapeString(CStr(chklstseries.Items(o))) & "'"
@@ -302,7 +302,7 @@ Partial Public Class frmContactSearch
                 WriteBlockNoNotInCatDeleteExcel()
             End If
 
-        ElseIf rdoblocknonotcat.Checked = True Then
+        ElseIf rdononblocknowithcat.Checked = True Then
             If filetype = "Text" Then
                 WriteNONBlockNoWithCatDeleteText()
             Else

@@ -364,8 +364,9 @@ Partial Public Class frmContactSearch
             cmbgroup.Focus()
             Exit Sub
         Else
-            ' Each checked series is escaped and quoted, then appended to the current strsub. With
-            ' nothing checked, strsub keeps whatever value it already had.
+            ' Each checked series is escaped and quoted, then joined into strsub. With nothing
+            ' checked, strsub stays empty and the whole group is copied.
+            strsub = ""
             For Each o In chklstseries.CheckedIndices
                 If strsub = "" Then
                     strsub = "'" & MySqlHelper.EscapeString(CStr(chklstseries.Items.Item(o))) & "'"

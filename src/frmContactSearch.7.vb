@@ -25,10 +25,10 @@ Partial Public Class frmContactSearch
             ' CommandTimeout is in seconds, and 14400 allows four hours for large groups.
             com1.CommandTimeout = 14400
             com1.ExecuteNonQuery()
+            MsgBox("Contacts Inserted into " & cmbtogroup.Text & " Successfully.", , "Copy")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        MsgBox("Contacts Inserted into " & cmbtogroup.Text & " Successfully.", , "Copy")
 
     End Sub
     Private Sub cmbarea_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbarea.LostFocus

@@ -39,6 +39,7 @@ Partial Public Class frmContactSearch1
             ' strsub becomes a comma-separated list of quoted, escaped series for an IN clause.
             ' For example, checking 9876 and 9812 gives '9876','9812'. When nothing is checked it
             ' stays empty and no series filter is applied.
+            strsub = ""
             For Each o In Me.chklstseries.CheckedIndices
                 If strsub = "" Then
                     strsub = "'" & MySqlHelper.EscapeString(CStr(Me.chklstseries.Items(o))) & "'"
@@ -109,6 +110,7 @@ Partial Public Class frmContactSearch1
             MsgBox("Please Select Group.", MsgBoxStyle.OkOnly, "Group")
             cmbgroup.Focus()
         Else
+            strsub = ""
             For Each o In Me.chklstseries.CheckedIndices
                 If strsub = "" Then
                     strsub = "'" & MySqlHelper.EscapeString(CStr(Me.chklstseries.Items(o))) & "'"
@@ -129,6 +131,7 @@ Partial Public Class frmContactSearch1
             MsgBox("Please Select Group.", MsgBoxStyle.OkOnly, "Group")
             cmbgroup.Focus()
         Else
+            strsub = ""
             For Each o In Me.chklstseries.CheckedIndices
                 If strsub = "" Then
                     strsub = "'" & MySqlHelper.EscapeString(CStr(Me.chklstseries.Items(o))) & "'"
@@ -259,7 +262,7 @@ Partial Public Class frmContactSearch1
             Else
                 WriteBlockNoNotInCatExcel()
             End If
-        ElseIf rdoblocknonotcat.Checked Then
+        ElseIf rdononblocknowithcat.Checked Then
             If filetype = "Text" Then
                 WriteNONBlockNoWithCatText()
             Else

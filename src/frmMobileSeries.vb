@@ -58,6 +58,7 @@ Public Class frmMobileSeries
         col1.Width = 150
         ts.GridColumnStyles.Add(col)
         ts.GridColumnStyles.Add(col1)
+        dgarea.TableStyles.Clear()
         dgarea.TableStyles.Add(ts)
 
     End Sub
@@ -110,6 +111,7 @@ Public Class frmMobileSeries
                 com.Parameters.AddWithValue("@series", y)
                 dr = com.ExecuteReader
                 If dr.HasRows = False Then
+                    dr.Close()
                     ' The insert gives no column list, so the table must have exactly two columns,
                     ' area then series.
                     com = New MySql.Data.MySqlClient.MySqlCommand("insert into ServiceSeries values (@area,@series) ", con)
@@ -127,6 +129,7 @@ Public Class frmMobileSeries
             com.Parameters.AddWithValue("@series", txtseries.Text)
             dr = com.ExecuteReader
             If dr.HasRows = False Then
+                dr.Close()
                 com = New MySql.Data.MySqlClient.MySqlCommand("insert into ServiceSeries values (@area,@series) ", con)
                 com.Parameters.AddWithValue("@area", cmbarea.Text)
                 com.Parameters.AddWithValue("@series", txtseries.Text)
