@@ -41,7 +41,11 @@ Public Class CheckFolder
                         tcom1 = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", tcon1)
                         tcom1.Parameters.AddWithValue("@mobileno", mobile)
                         tdr1 = tcom1.ExecuteReader
-                        If tdr1.Read = False Then
+                        ' The reader is closed before the move, so a failed move leaves the
+                        ' connection free for the next lookup.
+                        Dim blocked As Boolean = tdr1.Read
+                        tdr1.Close()
+                        If blocked = False Then
                             ' Paths are joined by plain concatenation, so the source, delivery and
                             ' blocked paths must end with a separator.
                             sfpath = myspath & filename
@@ -52,7 +56,6 @@ Public Class CheckFolder
                             bfpath = mybpath & filename
                             IO.File.Move(sfpath, bfpath)
                         End If
-                        tdr1.Close()
                         If flg(myno) = True Then
                             Exit Sub
                         End If

@@ -33,9 +33,9 @@ Public Class frmReadTraiCSV
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' A trailing "\" is added because file names are appended straight onto the folder
-            ' text elsewhere.
-            txtsfile1.Text = FolderBrowserDialog1.SelectedPath & "\"
+            ' A trailing separator is added because file names are appended straight onto the
+            ' folder text elsewhere.
+            txtsfile1.Text = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
@@ -43,7 +43,7 @@ Public Class frmReadTraiCSV
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            txtdfile1.Text = FolderBrowserDialog1.SelectedPath & "\"
+            txtdfile1.Text = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
@@ -55,17 +55,17 @@ Public Class frmReadTraiCSV
         Process.Start("explorer.exe", txtdfile1.Text)
     End Sub
 
-    Private Sub StartProcess()
+    Private Function StartProcess() As Boolean
         txtlog.Text = txtlog.Text & "Step1 Started.....Please Wait" & vbCrLf
         If txtsfile1.Text = "" Then
             MsgBox("Please Select Source Folder", MsgBoxStyle.OkOnly, "Source Folder")
             txtsfile1.Focus()
-            Exit Sub
+            Return False
         End If
         If txtdfile1.Text = "" Then
             MsgBox("Please Select Destination Folder", MsgBoxStyle.OkOnly, "Destination Folder")
             txtdfile1.Focus()
-            Exit Sub
+            Return False
         End If
         ' Existing output files are overwritten (append is False), so each run starts them empty.
         sw1 = New StreamWriter(txtdfile1.Text & "BlockNumbers.csv", False)
@@ -173,7 +173,8 @@ Public Class frmReadTraiCSV
         sw3.Close()
         Timer1.Enabled = False
         txtlog.Text = txtlog.Text & "Step1 Complete Successfully" & vbCrLf & vbCrLf
-    End Sub
+        Return True
+    End Function
 
     Private Sub cmdstart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdstart1.Click
         DisableButton()
@@ -320,7 +321,10 @@ Public Class frmReadTraiCSV
         ' Lets the disabled buttons and busy picture paint before the blocking work starts.
         System.Windows.Forms.Application.DoEvents()
         txtlog.Text = txtlog.Text & "Step1" & vbCrLf
-        StartProcess()
+        If StartProcess() = False Then
+            EnableButton()
+            Exit Sub
+        End If
         txtlog.Text = txtlog.Text & "Step2" & vbCrLf
         TruncateTables()
         txtlog.Text = txtlog.Text & "Step3" & vbCrLf

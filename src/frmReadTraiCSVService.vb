@@ -20,9 +20,9 @@ Public Class frmReadTraiCSVService
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' File names are appended straight to these paths, so the trailing backslash is
+            ' File names are appended straight to these paths, so the trailing separator is
             ' required. A path typed by hand must end with one too.
-            txtsfile1.Text = FolderBrowserDialog1.SelectedPath & "\"
+            txtsfile1.Text = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
     Private Sub cmddbrowse1_Click(sender As System.Object, e As System.EventArgs) Handles cmddbrowse1.Click
@@ -30,7 +30,7 @@ Public Class frmReadTraiCSVService
         FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-            txtdfile1.Text = FolderBrowserDialog1.SelectedPath & "\"
+            txtdfile1.Text = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
     Private Sub cmdsopen1_Click(sender As System.Object, e As System.EventArgs) Handles cmdsopen1.Click
@@ -47,16 +47,16 @@ Public Class frmReadTraiCSVService
     ''' AllowVoiceCall.csv in the destination folder. It keeps only rows whose first field is a
     ''' checked service area code.
     ''' </summary>
-    Private Sub StartProcess()
+    Private Function StartProcess() As Boolean
         txtlog.Text = txtlog.Text & "Step1 Started.....Please Wait" & vbCrLf
         If txtsfile1.Text = "" Then
             MsgBox("Please Select Source Folder", , "Source Folder")
             txtsfile1.Focus()
-            Exit Sub
+            Return False
         ElseIf txtdfile1.Text = "" Then
             MsgBox("Please Select Destination Folder", , "Destination Folder")
             txtdfile1.Focus()
-            Exit Sub
+            Return False
         End If
 
         ' Each run overwrites all three output files. With no area checked they are left empty,
@@ -178,7 +178,8 @@ Public Class frmReadTraiCSVService
         sw3.Close()
         Timer1.Enabled = False
         txtlog.Text = txtlog.Text & "Step1 Complete Successfully" & vbCrLf & vbCrLf
-    End Sub
+        Return True
+    End Function
     Private Sub cmdstart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdstart1.Click
         StartProcess()
         MsgBox("Process Complete", , "Process")
@@ -331,7 +332,7 @@ Public Class frmReadTraiCSVService
     ''' </summary>
     Private Sub cmdFull_Click(sender As System.Object, e As System.EventArgs) Handles cmdFull.Click
         txtlog.Text = txtlog.Text & "Step1" & vbCrLf
-        StartProcess()
+        If StartProcess() = False Then Exit Sub
         txtlog.Text = txtlog.Text & "Step2" & vbCrLf
         TruncateTables()
         txtlog.Text = txtlog.Text & "Step3" & vbCrLf

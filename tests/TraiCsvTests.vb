@@ -55,4 +55,42 @@ Public Class TraiCsvTests
         Assert.Contains("3 Rows Read" & vbCrLf & "1 BlockNos Added" & vbCrLf & "1 BlockNos Deleted", log)
         Assert.Equal({"Please Select Source Folder", "Incremental Complete"}, Messages)
     End Sub
+
+    <Fact>
+    Public Sub ServiceAreaProcessKeepsOnlyTheRowsOfTheCheckedAreaCodes()
+        Dim source = NewFolder() & "/", destination = NewFolder() & "/"
+        File.WriteAllLines(source & "all.csv", {Header, """1"",""9876543210"",""0"",""A"",""Mobile""", """3"",""9812345678"",""2"",""A"",""Mobile""", """12"",""9123456789"",""0"",""D"",""Landline"""})
+        Run(Sub()
+                Dim form As New frmReadTraiCSVService
+                form.Show()
+                form.txtsfile1.Text = source
+                form.txtdfile1.Text = destination
+                form.chklstservicecode.SetItemChecked(2, True)
+                form.chklstservicecode.SetItemChecked(11, True)
+                form.cmdstart1.PerformClick()
+                form.Close()
+            End Sub)
+        Assert.Equal({"9812345678"}, File.ReadAllLines(destination & "BlockNumbers.csv"))
+        Assert.Equal({"3,9812345678,0,1,0,0,0,0,0,A,Mobile"}, File.ReadAllLines(destination & "BlockNoInfo.csv"))
+        Assert.Equal({"12,9123456789,D,Landline"}, File.ReadAllLines(destination & "AllowVoiceCall.csv"))
+    End Sub
+
+    <Fact>
+    Public Sub FullProcessStopsOnAnEmptyFolderWithTheTablesUntouched()
+        Sql("truncate table blocknumbers", "insert into blocknumbers values ('9876543210')")
+        Run(Sub()
+                Dim plain As New frmReadTraiCSV
+                plain.Show()
+                plain.cmdFull.PerformClick()
+                plain.Close()
+                Dim service As New frmReadTraiCSVService
+                service.Show()
+                service.txtsfile1.Text = NewFolder() & "/"
+                service.txtdfile1.Text = ""
+                service.cmdFull.PerformClick()
+                service.Close()
+            End Sub)
+        Assert.Equal({"9876543210"}, Blocked())
+        Assert.Equal({"Please Select Source Folder", "Please Select Destination Folder"}, Messages)
+    End Sub
 End Class
