@@ -56,8 +56,8 @@ Public Class frmFilterMulti2Columns
 
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or _
                str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
-                        ' "Block_" goes right after the last path separator, so C:\out\list.csv gives
-                        ' C:\out\Block_list.csv. Text output gets no All_ file.
+                        ' "Block_" goes right after the last path separator, so C:\out\list.csv
+                        ' gives C:\out\Block_list.csv. Text output gets no All_ file.
                         blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
                         dtype = "Text"
                     ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or _

@@ -44,9 +44,9 @@ Public Class frmFilterSingle
                 Try
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
                         dtype = "Text"
-                        ' The prefix goes after the last path separator, so "C:\out\list.txt" gives
-                        ' "C:\out\Block_list.txt". All three outputs share one folder and one
-                        ' extension.
+                        ' The prefix goes after the last path separator, so "C:\out\list.txt"
+                        ' gives "C:\out\Block_list.txt". All three outputs share one folder and
+                        ' one extension.
                         blockfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Block_")
                         errorfile = str.Insert(str.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, "Error_")
                     ElseIf str.Substring(str.LastIndexOf(".") + 1).ToLower = "xls" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
