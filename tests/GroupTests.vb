@@ -17,16 +17,6 @@ Public Class GroupTests
             "insert into ServiceSeries values ('" & Delhi & "','9876'), ('" & Delhi & "','9812'), ('" & Delhi & "','9123'), ('" & Delhi & "','9000')")
     End Sub
 
-    Private Shared Function Rows(ByVal query As String) As String()
-        Dim found As New List(Of String)
-        Using command As New MySql.Data.MySqlClient.MySqlCommand(query, con), reader = command.ExecuteReader()
-            While reader.Read()
-                found.Add(reader.GetString(0))
-            End While
-        End Using
-        Return found.ToArray()
-    End Function
-
     Private Shared Function Saved(ByVal ext As String) As String
         Dim file = Path.Combine(NewFolder(), "out." & ext)
         Files.Enqueue(file)

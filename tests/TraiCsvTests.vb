@@ -5,16 +5,6 @@ Imports WellaNo
 Public Class TraiCsvTests
     Private Const Header As String = """Service Area Code"",""Phone Number"",""Preferences"",""Opstype"",""Phone Type"""
 
-    Private Shared Function Blocked() As String()
-        Dim numbers As New List(Of String)
-        Using command As New MySql.Data.MySqlClient.MySqlCommand("select mobileno from blocknumbers order by mobileno", con), reader = command.ExecuteReader()
-            While reader.Read()
-                numbers.Add(reader.GetString(0))
-            End While
-        End Using
-        Return numbers.ToArray()
-    End Function
-
     <Fact>
     Public Sub FullProcessSplitsTheCsvFilesAndReloadsBlockNumbers()
         Sql("truncate table blocknumbers", "insert into blocknumbers values ('9000000000')")
@@ -31,7 +21,7 @@ Public Class TraiCsvTests
         Assert.Equal({"9876543210", "9812345678"}, File.ReadAllLines(destination & "BlockNumbers.csv"))
         Assert.Equal({"DL,9876543210,1,0,1,0,0,0,0,A,Mobile"}, File.ReadAllLines(destination & "BlockNoInfo.csv"))
         Assert.Equal({"DL,9123456789,D,Landline"}, File.ReadAllLines(destination & "AllowVoiceCall.csv"))
-        Assert.Equal({"9812345678", "9876543210"}, Blocked())
+        Assert.Equal({"9812345678", "9876543210"}, Rows("select mobileno from blocknumbers order by mobileno"))
         Assert.Equal({"Full Process Completed Successfully"}, Messages)
     End Sub
 
@@ -51,7 +41,7 @@ Public Class TraiCsvTests
                 log = form.txtlog.Text
                 form.Close()
             End Sub)
-        Assert.Equal({"9812345678", "9876543210"}, Blocked())
+        Assert.Equal({"9812345678", "9876543210"}, Rows("select mobileno from blocknumbers order by mobileno"))
         Assert.Contains("3 Rows Read" & vbCrLf & "1 BlockNos Added" & vbCrLf & "1 BlockNos Deleted", log)
         Assert.Equal({"Please Select Source Folder", "Incremental Complete"}, Messages)
     End Sub
@@ -90,7 +80,7 @@ Public Class TraiCsvTests
                 service.cmdFull.PerformClick()
                 service.Close()
             End Sub)
-        Assert.Equal({"9876543210"}, Blocked())
+        Assert.Equal({"9876543210"}, Rows("select mobileno from blocknumbers order by mobileno"))
         Assert.Equal({"Please Select Source Folder", "Please Select Destination Folder"}, Messages)
     End Sub
 End Class
