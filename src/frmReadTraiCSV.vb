@@ -178,9 +178,9 @@ Public Class frmReadTraiCSV
 
     Private Sub cmdstart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdstart1.Click
         DisableButton()
-        StartProcess()
+        Dim done As Boolean = StartProcess()
         EnableButton()
-        MsgBox("Process Complete", MsgBoxStyle.OkOnly, "Process")
+        If done Then MsgBox("Process Complete", MsgBoxStyle.OkOnly, "Process")
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -181,8 +181,7 @@ Public Class frmReadTraiCSVService
         Return True
     End Function
     Private Sub cmdstart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdstart1.Click
-        StartProcess()
-        MsgBox("Process Complete", , "Process")
+        If StartProcess() Then MsgBox("Process Complete", , "Process")
     End Sub
 
     ''' <summary>

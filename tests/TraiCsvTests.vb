@@ -66,21 +66,23 @@ Public Class TraiCsvTests
     End Sub
 
     <Fact>
-    Public Sub FullProcessStopsOnAnEmptyFolderWithTheTablesUntouched()
+    Public Sub FullProcessAndProcessStopOnAnEmptyFolderWithTheTablesUntouched()
         Sql("truncate table blocknumbers", "insert into blocknumbers values ('9876543210')")
         Run(Sub()
                 Dim plain As New frmReadTraiCSV
                 plain.Show()
                 plain.cmdFull.PerformClick()
+                plain.cmdstart1.PerformClick()
                 plain.Close()
                 Dim service As New frmReadTraiCSVService
                 service.Show()
                 service.txtsfile1.Text = NewFolder() & "/"
                 service.txtdfile1.Text = ""
                 service.cmdFull.PerformClick()
+                service.cmdstart1.PerformClick()
                 service.Close()
             End Sub)
         Assert.Equal({"9876543210"}, Rows("select mobileno from blocknumbers order by mobileno"))
-        Assert.Equal({"Please Select Source Folder", "Please Select Destination Folder"}, Messages)
+        Assert.Equal({"Please Select Source Folder", "Please Select Source Folder", "Please Select Destination Folder", "Please Select Destination Folder"}, Messages)
     End Sub
 End Class
