@@ -119,6 +119,7 @@ Public Class frmFilter
             Catch ex As Exception
                 If ex.Message.Contains("Invalid index.") = True Then
                     MsgBox("Sheet1 not found.", , "Sheet1")
+                    EnableButton()
                     Exit Sub
                 End If
             End Try
@@ -293,6 +294,7 @@ Public Class frmFilter
             MsgBox("Filter Complete.", , "Filter")
         Catch ex As Exception
             MsgBox(ex.ToString & vbNewLine & ex.Message, , "Error")
+            EnableButton()
         End Try
     End Sub
 

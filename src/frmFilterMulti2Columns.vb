@@ -241,7 +241,7 @@ Public Class frmFilterMulti2Columns
                                 Else
                                     swl.Write(row(index - 1) + ",")
                                 End If
-                            Else
+                            ElseIf index <> colcount Then
                                 swl.Write(",")
                             End If
                         Next
@@ -255,7 +255,7 @@ Public Class frmFilterMulti2Columns
                                 Else
                                     swl.Write(row(index - 1) + ",")
                                 End If
-                            Else
+                            ElseIf index <> colcount Then
                                 swl.Write(",")
                             End If
                         Next
@@ -553,7 +553,7 @@ Public Class frmFilterMulti2Columns
                                 Else
                                     swt.Write(buffer(index - 1) + ",")
                                 End If
-                            Else
+                            ElseIf index <> row + 1 Then
                                 swt.Write(",")
                             End If
                         Next
@@ -566,7 +566,7 @@ Public Class frmFilterMulti2Columns
                                 Else
                                     swt.Write(buffer(index - 1) + ",")
                                 End If
-                            Else
+                            ElseIf index <> row + 1 Then
                                 swt.Write(",")
                             End If
                         Next

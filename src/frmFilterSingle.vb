@@ -102,6 +102,7 @@ Public Class frmFilterSingle
         Catch ex As Exception
             If ex.Message.Contains("Invalid index.") Then
                 MsgBox("Sheet1 not found.", , "Sheet1")
+                EnableButton()
                 Return
             End If
         End Try

@@ -4,7 +4,11 @@ Imports WellaNo
 ''' outputs against the lists.
 ''' </summary>
 Public Class FilterTests
-    Private Shared Sub Filter(ByVal form As Form, ByVal browse As Button, ByVal save As Button, ByVal start As Button, ByVal source As String, ByVal output As String)
+    ''' <summary>
+    ''' Runs the source into the output, then browses each later source in the same window and
+    ''' starts again.
+    ''' </summary>
+    Private Shared Sub Filter(ByVal form As Form, ByVal browse As Button, ByVal save As Button, ByVal start As Button, ByVal source As String, ByVal output As String, ParamArray later As String())
         Files.Enqueue(source)
         Files.Enqueue(output)
         Run(Sub()
@@ -12,9 +16,27 @@ Public Class FilterTests
                 browse.PerformClick()
                 save.PerformClick()
                 start.PerformClick()
+                For Each again In later
+                    Files.Enqueue(again)
+                    browse.PerformClick()
+                    start.PerformClick()
+                Next
                 form.Close()
             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' A workbook whose only sheet is not named Sheet1.
+    ''' </summary>
+    Private Shared Function WithoutSheet1(ByVal folder As String) As String
+        Dim file = Path.Combine(folder, "other.xls")
+        Using stream As New FileStream(file, FileMode.Create)
+            Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook()
+            book.CreateSheet("Data")
+            book.Write(stream)
+        End Using
+        Return file
+    End Function
 
     Private Shared Sub Block(ParamArray numbers As String())
         Sql("truncate table blocknumbers", "insert into blocknumbers values ('" & String.Join("'), ('", numbers) & "')")
@@ -39,10 +61,11 @@ Public Class FilterTests
         Dim folder = NewFolder()
         WriteSheet(Path.Combine(folder, "in.xlsx"), {"Mobile"}, {9876543210.0}, {9123456789.0}, {"98765abc"})
         Dim form As New frmFilterSingle
-        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xlsx"), Path.Combine(folder, "out.xlsx"))
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, WithoutSheet1(folder), Path.Combine(folder, "out.xlsx"), Path.Combine(folder, "in.xlsx"))
         Assert.Equal({"Mobile No", "9123456789"}, ReadSheet(Path.Combine(folder, "out.xlsx")))
         Assert.Equal({"Mobile No", "9876543210"}, ReadSheet(Path.Combine(folder, "Block_out.xlsx")))
         Assert.Equal({"Mobile No", "98765abc"}, ReadSheet(Path.Combine(folder, "Error_out.xlsx")))
+        Assert.Equal("Sheet1 not found.", Messages.First())
     End Sub
 
     <Fact>
@@ -50,9 +73,12 @@ Public Class FilterTests
         Block("9876543210")
         Dim folder = NewFolder()
         WriteSheet(Path.Combine(folder, "in.xls"), {"Name", "Mobile", "City"}, {"Ram", 9123456789.0, "Delhi"}, {"Sam", 9876543210.0, "Pune"}, {"Tom", "12345", "Agra"})
+        Dim blank As New frmFilter
+        Filter(blank, blank.cmdbrowse, blank.cmdsave, blank.cmdstart, Path.Combine(folder, "in.xls"), Path.Combine(folder, "none.xls"))
+        Assert.True(blank.cmdstart.Enabled)
         Dim form As New frmFilter
         form.cmbto.Text = "B"
-        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xls"), Path.Combine(folder, "out.xls"))
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, WithoutSheet1(folder), Path.Combine(folder, "out.xls"), Path.Combine(folder, "in.xls"))
         Assert.Equal({"Name,Mobile,City", "Ram,9123456789,Delhi"}, ReadSheet(Path.Combine(folder, "out.xls")))
         Assert.Equal({"Mobile No", "Sam,9876543210,Pune"}, ReadSheet(Path.Combine(folder, "Block_out.xls")))
         Assert.Equal({"Mobile No", "Tom,12345,Agra"}, ReadSheet(Path.Combine(folder, "Error_out.xls")))
@@ -62,12 +88,18 @@ Public Class FilterTests
     Public Sub MobileAndLandlineKeepsEveryFieldOfARowWithOneNumberBlocked()
         Block("9876543210", "9812345678")
         Dim folder = NewFolder()
-        File.WriteAllLines(Path.Combine(folder, "in.csv"), {"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Sam,9876543210,9812345678", "Tom,9876543210,9000000002"})
+        File.WriteAllLines(Path.Combine(folder, "in.csv"), {"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Sam,9876543210,9812345678", "Tom,9876543210,9000000002", "Kim,9000000003,9812345678"})
+        WriteSheet(Path.Combine(folder, "in.xls"), {"Name", "Mobile", "Landline"}, {"Kim", 9000000003.0, 9812345678.0})
         Dim form As New frmFilterMulti2Columns
         form.cmbto1.Text = "B"
         form.cmbto2.Text = "C"
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xls"), Path.Combine(folder, "xls.csv"))
+        Assert.Equal({"Name, Mobile, Landline", "Kim,9000000003,"}, File.ReadAllLines(Path.Combine(folder, "xls.csv")))
+        form = New frmFilterMulti2Columns
+        form.cmbto1.Text = "B"
+        form.cmbto2.Text = "C"
         Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.csv"), Path.Combine(folder, "out.csv"))
-        Assert.Equal({"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Tom,,9000000002"}, File.ReadAllLines(Path.Combine(folder, "out.csv")))
+        Assert.Equal({"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Tom,,9000000002", "Kim,9000000003,"}, File.ReadAllLines(Path.Combine(folder, "out.csv")))
         Assert.Equal({"Name,Mobile,Landline", "Sam,9876543210,9812345678"}, File.ReadAllLines(Path.Combine(folder, "Block_out.csv")))
     End Sub
 
