@@ -46,6 +46,7 @@ Partial Public Class frmContactSearch
             ptype = "Export"
             cmdexport1.Text = "Export"
             Panel3.Show()
+            Panel1.Hide()
             txtfrom.Clear()
             txtto.Clear()
             Exit Sub

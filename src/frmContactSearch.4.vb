@@ -199,6 +199,7 @@ Partial Public Class frmContactSearch
             ' A doubled ampersand shows a single & on the button instead of marking an access key.
             cmdexport1.Text = "Export && Delete"
             Panel3.Show()
+            Panel1.Hide()
             txtfrom.Clear()
             txtto.Clear()
         Else

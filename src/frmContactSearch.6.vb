@@ -377,6 +377,7 @@ Partial Public Class frmContactSearch
             ' The panel opens only after a source group is chosen. The target group is cleared so
             ' it must be picked afresh.
             Panel1.Show()
+            Panel3.Hide()
             cmbtogroup.Text = ""
         End If
     End Sub

@@ -130,7 +130,7 @@ Public Class GroupTests
     Public Sub ServiceAreaContactsExportsBySeriesAndFilterARangeAndCopiesToAGroup()
         FillGroups()
         Dim series = Saved("txt"), range = Saved("txt"), withCat = Saved("txt")
-        Dim panelOnTop As Boolean
+        Dim panelOnTop As Boolean, panels = ""
         Run(Sub()
                 Dim form As New frmContactSearch
                 form.Show()
@@ -139,6 +139,7 @@ Public Class GroupTests
                 form.rdondnc.Checked = True
                 form.cmdexport.PerformClick()
                 ChooseSeries(form.cmbarea, form.chklstseries)
+                form.cmdcopy.PerformClick()
                 form.rdopartial.Checked = True
                 form.cmdexport.PerformClick()
                 panelOnTop = form.GetChildAtPoint(form.Panel3.Location + New Drawing.Size(5, 5), GetChildAtPointSkip.Invisible) Is form.Panel3
@@ -154,10 +155,16 @@ Public Class GroupTests
                 form.cmdstart.PerformClick()
                 form.cmbtogroup.Text = New String("x"c, 60)
                 form.cmdstart.PerformClick()
+                form.rdopartial.Checked = True
+                form.cmdexportdelete.PerformClick()
+                panels = $"{form.Panel1.Visible} {form.Panel3.Visible}"
+                form.cmdcopy.PerformClick()
+                panels &= $", {form.Panel1.Visible} {form.Panel3.Visible}"
                 form.Close()
             End Sub)
         Assert.Equal({"Mobile No", "9876543210"}, File.ReadAllLines(series))
         Assert.True(panelOnTop)
+        Assert.Equal("False True, True False", panels)
         Assert.Equal({"Mobile No", "9123456789", "9812345678"}, File.ReadAllLines(range))
         Assert.Equal({"Mobile No", "9000000001"}, File.ReadAllLines(withCat))
         Assert.Equal({"9123456789", "9812345678", "9876543210"}, Rows("select mobileno from contacts where groupname='Leads' order by mobileno"))
