@@ -30,11 +30,7 @@ Public Class FilterTests
     ''' </summary>
     Private Shared Function WithoutSheet1(ByVal folder As String) As String
         Dim file = Path.Combine(folder, "other.xls")
-        Using stream As New FileStream(file, FileMode.Create)
-            Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook()
-            book.CreateSheet("Data")
-            book.Write(stream)
-        End Using
+        WriteSheet(file, "Data")
         Return file
     End Function
 

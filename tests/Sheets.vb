@@ -4,8 +4,12 @@ Imports NPOI.SS.UserModel
 ''' </summary>
 Public Module Sheets
     Public Sub WriteSheet(ByVal file As String, ParamArray rows As Object()())
+        WriteSheet(file, "Sheet1", rows)
+    End Sub
+
+    Public Sub WriteSheet(ByVal file As String, ByVal name As String, ParamArray rows As Object()())
         Dim book As IWorkbook = If(file.EndsWith(".xlsx"), New NPOI.XSSF.UserModel.XSSFWorkbook(), New NPOI.HSSF.UserModel.HSSFWorkbook())
-        Dim sheet = book.CreateSheet("Sheet1")
+        Dim sheet = book.CreateSheet(name)
         For r = 0 To rows.Length - 1
             Dim row = sheet.CreateRow(r)
             For c = 0 To rows(r).Length - 1
