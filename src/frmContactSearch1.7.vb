@@ -38,7 +38,6 @@ Partial Public Class frmContactSearch1
     Private Sub WriteNONBlockNoWithCatExcel()
         Dim xla As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.ApplicationClass
         Dim filename As String
-        Dim grp As String = MySqlHelper.EscapeString(cmbgroup.Text)
         If ext = "xlsx" Then
             filename = AppPath + "\DummyFile.xlsx"
         Else
@@ -48,22 +47,19 @@ Partial Public Class frmContactSearch1
         fi.CopyTo(str, True)
         Dim xls As Microsoft.Office.Interop.Excel.Workbook = xla.Workbooks.Open(str)
         Dim xlsht As Microsoft.Office.Interop.Excel.Worksheet = xls.ActiveSheet
+        ' The export and the delete share this filter; in Partial the delete also embeds nquery,
+        ' whose @grp the same parameter binds. As in the sibling exports, only the full export
+        ' trims the group name.
+        Dim grp As String = If(qtype = "Partial", cmbgroup.Text, Trim(cmbgroup.Text))
+        Dim filter As String = "groupname=@grp and mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)"
+        If strsub <> "" Then filter = filter & " and substring(mobileno,1,4) in (" & strsub & ")"
         If qtype = "Partial" Then
-            If strsub <> "" Then
-                query = "select *, row_number() OVER (ORDER BY mobileno) a from contacts where groupname='" & grp & "' and substring(mobileno,1,4) in (" & strsub & ") " & _
-                " and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)) "
-            Else
-                query = "select *, row_number() OVER (ORDER BY mobileno) a from contacts where groupname='" & grp & "' and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)) "
-            End If
-            nquery = "select mobileno  from (" + query + ")x where x.a >= " & Val(txtfrom.Text) & " and x.a <= " & Val(txtto.Text)
+            nquery = "select mobileno from (select *, row_number() OVER (ORDER BY mobileno) a from contacts where " & filter & ")x where x.a >= " & Val(txtfrom.Text) & " and x.a <= " & Val(txtto.Text)
             com = New MySqlCommand(nquery, con)
         Else
-            If strsub <> "" Then
-                com = New MySqlCommand("select mobileno from contacts where groupname='" & Trim(grp) & "' and  substring(mobileno,1,4) in (" & strsub & ") and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo))", con)
-            Else
-                com = New MySqlCommand("select mobileno from contacts where groupname='" & Trim(grp) & "' and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo))", con)
-            End If
+            com = New MySqlCommand("select mobileno from contacts where " & filter, con)
         End If
+        com.Parameters.AddWithValue("@grp", grp)
         com.CommandTimeout = 14400
         dr = com.ExecuteReader
         k = 2
@@ -76,19 +72,9 @@ Partial Public Class frmContactSearch1
         xls.Close()
         xla.Quit()
         If cmdtype = "Delete" Then
-            If qtype = "Partial" Then
-                If strsub <> "" Then
-                    com = New MySqlCommand("delete from contacts where groupname='" & grp & "' and  substring(mobileno,1,4) in (" & strsub & ") and mobileno in(" & nquery & ") and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo))  ", con)
-                Else
-                    com = New MySqlCommand("delete from contacts where groupname='" & grp & "' and mobileno in(" & nquery & ") and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)) ", con)
-                End If
-            Else
-                If strsub <> "" Then
-                    com = New MySqlCommand("delete from contacts where groupname='" & Trim(grp) & "' and  substring(mobileno,1,4) in (" & strsub & ") and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)) ", con)
-                Else
-                    com = New MySqlCommand("delete from contacts where groupname='" & Trim(grp) & "' and (mobileno not in (select mobileno from blocknumbers) and mobileno in (select mobileno from blocknoinfo)) ", con)
-                End If
-            End If
+            If qtype = "Partial" Then filter = filter & " and mobileno in(" & nquery & ")"
+            com = New MySqlCommand("delete from contacts where " & filter, con)
+            com.Parameters.AddWithValue("@grp", grp)
             com.CommandTimeout = 14400
             com.ExecuteNonQuery()
             MsgBox("Export and Delete Completed Successfully", MsgBoxStyle.OkOnly, "Export & Delete")
