@@ -137,16 +137,20 @@ Public Class frmCheckGroup
                                 WriteExcel()
                             Else
                                 MsgBox("Invalid File Type", MsgBoxStyle.OkOnly, "Invalid Type")
-                                ' Only this branch leaves before the delete below. Every other
-                                ' outcome of the block above goes on to the delete.
+                                ' Only a written export goes on to the delete below. An invalid
+                                ' type, a cancelled dialog or a failed write leaves before it.
                                 Exit Sub
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' The delete comes after the write, so the file is produced from the rows before
                 ' they are removed.
@@ -238,6 +242,8 @@ Public Class frmCheckGroup
         ' Each contact costs its own lookups: one in blocknumbers, possibly one in blocknoinfo,
         ' and one in allowvoicecall. A group of n numbers runs up to 3n extra queries.
         Dim totalno, excludenos, includenos, blocknos, nonblocknos, allowcalls, registered, nonregistered As Integer
+        ' Numbers found both in blocknumbers and in allowvoicecall, counted once as registered.
+        Dim both As Integer
         totalno = 0
         excludenos = 0
         blocknos = 0
@@ -257,6 +263,7 @@ Public Class frmCheckGroup
         dr.Close()
         For Each data In numbers
             totalno = totalno + 1
+            Dim blocked As Boolean = False
             com1 = New MySql.Data.MySqlClient.MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
             com1.Parameters.AddWithValue("@mobileno", data)
             dr1 = com1.ExecuteReader
@@ -264,6 +271,7 @@ Public Class frmCheckGroup
             ' exceeds excludenos, and nonblocknos below is never negative.
             If dr1.Read = True Then
                 dr1.Close()
+                blocked = True
                 excludenos = excludenos + 1
                 com2 = New MySql.Data.MySqlClient.MySqlCommand("select * from blocknoinfo where mobileno=@mobileno ", con)
                 com2.Parameters.AddWithValue("@mobileno", data)
@@ -276,12 +284,13 @@ Public Class frmCheckGroup
             dr1.Close()
 
             ' The allowvoicecall lookup runs for every number, whether or not it was in
-            ' blocknumbers. A number in both tables adds to excludenos and to blocknos.
+            ' blocknumbers. A number in both tables adds to excludenos, to blocknos and to both.
             com2 = New MySql.Data.MySqlClient.MySqlCommand("select * from allowvoicecall where mobileno=@mobileno ", con)
             com2.Parameters.AddWithValue("@mobileno", data)
             dr2 = com2.ExecuteReader
             If dr2.Read = True Then
                 blocknos = blocknos + 1
+                If blocked Then both = both + 1
             End If
             dr2.Close()
         Next
@@ -291,12 +300,12 @@ Public Class frmCheckGroup
         nonblocknos = excludenos - includenos
         ' This value appears in the message as "Non Block Numbers".
         nonregistered = totalno - excludenos
-        ' This value appears in the message as "Non Registered". It is totalno minus the sum, so a
-        ' number in both blocknumbers and allowvoicecall is subtracted twice.
-        registered = totalno - (excludenos + blocknos)
-        ' This value appears in the message as "Registered". It is a sum of two counts, so a
-        ' number in both tables is counted twice.
-        allowcalls = excludenos + blocknos
+        ' This value appears in the message as "Non Registered". A number in both blocknumbers and
+        ' allowvoicecall is subtracted once.
+        registered = totalno - (excludenos + blocknos - both)
+        ' This value appears in the message as "Registered": the numbers in blocknumbers or in
+        ' allowvoicecall, each counted once.
+        allowcalls = excludenos + blocknos - both
         ' Numbers in blocknoinfo but not in blocknumbers are never counted here. The Registered,
         ' Non Registered and "Non - BlockNo with BlockNo with Cat" exports do take that set into
         ' account, so their row counts can differ from these figures.
@@ -381,10 +390,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 com = New MySql.Data.MySqlClient.MySqlCommand("delete from contacts where groupname=@groupname and mobileno in (select mobileno from blocknumbers) ", con)
                 com.Parameters.AddWithValue("@groupname", Trim(cmbgroup.Text))
@@ -512,10 +525,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' NOT IN with a NULL mobileno in blocknumbers is never true in SQL. One such row
                 ' makes both this delete and WritenonNDNCText match nothing. The delete and
@@ -645,10 +662,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 com = New MySql.Data.MySqlClient.MySqlCommand("delete from contacts where groupname=@groupname and mobileno in (select mobileno from AllowVoiceCall) ", con)
                 com.Parameters.AddWithValue("@groupname", Trim(cmbgroup.Text))
@@ -983,10 +1004,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' Matches numbers present in blocknoinfo, whether or not they are also in
                 ' blocknumbers.
@@ -1111,10 +1136,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' The delete uses the same three-way OR as WriteRegisterText, so it removes
                 ' exactly the set that was written.
@@ -1239,10 +1268,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' A NULL mobileno in any of the three tables makes its NOT IN never true, and then
                 ' this delete and WriteNonRegisterText both match nothing.
@@ -1367,10 +1400,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' The same condition as WriteBlockNoNotInCatText, so the rows removed are the rows
                 ' just written.
@@ -1496,10 +1533,14 @@ Public Class frmCheckGroup
                             End If
                         Catch ex As Exception
                             MsgBox(ex.ToString & vbCrLf & ex.Message)
+                            Exit Sub
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+                    Exit Sub
                 End Try
                 ' The same condition as WriteNONBlockNoWithCatText. A NULL mobileno in
                 ' blocknumbers makes the NOT IN never true, and then nothing is removed.

@@ -64,6 +64,7 @@ Public Class GroupTests
     <Fact>
     Public Sub ContactsInformationCountsAndVerifiesAGroup()
         FillGroups()
+        Sql("insert into allowvoicecall values ('DL','9876543210','D','Mobile')")
         Run(Sub()
                 Dim form As New frmCheckGroup
                 form.Show()
@@ -73,7 +74,7 @@ Public Class GroupTests
                 form.Close()
             End Sub)
         Assert.Equal({"4 Records",
-                      String.Join(vbCrLf, "4 Total Contacts", "1 Block Numbers", "1 Block Numbers with Category", "2 Non Block Numbers", "1 Allow Voice Calls", "", "3 Registered", "1 Non Registered")}, Messages)
+                      String.Join(vbCrLf, "4 Total Contacts", "1 Block Numbers", "1 Block Numbers with Category", "2 Non Block Numbers", "2 Allow Voice Calls", "", "3 Registered", "1 Non Registered")}, Messages)
     End Sub
 
     <Fact>
@@ -101,7 +102,7 @@ Public Class GroupTests
     End Sub
 
     <Fact>
-    Public Sub ContactsInformationDeletePromptsNameTheirSetAndNoDeletesNothing()
+    Public Sub ContactsInformationDeletePromptsNameTheirSetAndNoOrAFailedExportDeletesNothing()
         FillGroups()
         Dim panelAfterNo As Boolean
         For Each answer In Enumerable.Repeat(DialogResult.No, 4)
@@ -119,10 +120,17 @@ Public Class GroupTests
                 form.cmdnonregister.PerformClick()
                 form.cmddeletendnc.Visible = True
                 form.cmddeletendnc.PerformClick()
+                Files.Enqueue("")
+                form.cmdexport.PerformClick()
+                Files.Enqueue(Path.Combine(NewFolder(), "missing", "out.txt"))
+                form.cmdexportndnc.PerformClick()
                 form.Close()
             End Sub)
         Assert.False(panelAfterNo)
-        Assert.Equal({"Really  want to Delete Partial Rows?", "Really  want to Delete Registered Nos?", "Really  want to Delete Non Registered Nos?", "Really  want to Delete NDNC Clients?"}, Messages)
+        Assert.Equal({"Really  want to Delete Partial Rows?", "Really  want to Delete Registered Nos?", "Really  want to Delete Non Registered Nos?", "Really  want to Delete NDNC Clients?",
+                      "Really  want to Delete All Records?", "Really  want to Delete Block Nos?"}, Messages.Take(6))
+        Assert.Contains("DirectoryNotFoundException", Messages(6))
+        Assert.Equal(7, Messages.Count)
         Assert.Equal(4, Rows("select mobileno from contacts").Length)
     End Sub
 

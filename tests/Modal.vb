@@ -2,7 +2,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal windows that a job shows, so that no test hangs on one: it keeps the text of
 ''' each message box and closes it (Yes, or OK, unless an answer is queued), and types the next
-''' queued path into a file dialog. Queued steps run one by one while nothing modal is open.
+''' queued path into a file dialog, or cancels the dialog for an empty one. Queued steps run one
+''' by one while nothing modal is open.
 ''' </summary>
 Public Module Modal
     Public ReadOnly Messages As New List(Of String)
@@ -33,8 +34,9 @@ Public Module Modal
                 box.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(yesNo, DialogResult.Yes, DialogResult.OK))
             Else
                 Dim dialog As FileDialog = Field(box, "owner")
-                Field(dialog, "fileNameComboBox").Text = Files.Dequeue()
-                Field(dialog, "openSaveButton").PerformClick()
+                Dim file = Files.Dequeue()
+                Field(dialog, "fileNameComboBox").Text = file
+                Field(dialog, If(file = "", "cancelButton", "openSaveButton")).PerformClick()
             End If
         Next
     End Sub
