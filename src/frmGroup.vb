@@ -139,6 +139,8 @@ Public Class frmGroup
         ' overwritten.
         If cmdsave.Enabled = False Then
             pos = dggroup.CurrentRowIndex
+            ' The grid's empty new row, the only one while the table has no rows, holds no group.
+            If pos < 0 Or pos >= CType(dggroup.DataSource, DataTable).Rows.Count Then Exit Sub
             ' Column 0 is the name and column 1 the mark, following the table's column order.
             txtgroup.Text = dggroup.Item(pos, 0)
             s = dggroup.Item(pos, 1)

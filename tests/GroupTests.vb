@@ -41,19 +41,21 @@ Public Class GroupTests
         Dim added(), marked() As String
         Run(Sub()
                 Dim form As New frmGroup
+                Dim clickGrid = Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.dggroup, {EventArgs.Empty})
                 form.Show()
                 form.cmdadd.PerformClick()
                 form.txtgroup.Text = "Trade"
                 form.rdoused.Checked = True
                 form.cmdsave.PerformClick()
                 added = Rows("select concat(groupname,' ',grouptype) from groupmaster")
-                form.txtgroup.Text = "Trade"
+                clickGrid()
                 form.cmdedit.PerformClick()
                 form.rdounused.Checked = True
                 form.cmdsave.PerformClick()
                 marked = Rows("select concat(groupname,' ',grouptype) from groupmaster")
                 form.txtgroup.Text = "Trade"
                 form.cmddelete.PerformClick()
+                clickGrid()
                 form.Close()
             End Sub)
         Assert.Equal({"Trade Used"}, added)
