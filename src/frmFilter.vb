@@ -22,6 +22,8 @@ Public Class frmFilter
         OpenFileDialog1.ShowDialog()
         str = OpenFileDialog1.FileName
         txtfile.Text = str
+        ' A cancelled dialog or an unknown type leaves no source type from an earlier choice.
+        stype = ""
         If str = "" Then Exit Sub
         Try
             ' The extension is taken after the last dot, so "list.CSV" counts as Text. A name with
@@ -46,6 +48,8 @@ Public Class frmFilter
             SaveFileDialog1.ShowDialog()
             str = SaveFileDialog1.FileName
             txtsavefile.Text = str
+            ' A cancelled dialog or an unknown type leaves no output type from an earlier choice.
+            dtype = ""
             If str = "" Then Exit Sub
             Try
                 If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
@@ -119,6 +123,8 @@ Public Class frmFilter
             Catch ex As Exception
                 If ex.Message.Contains("Invalid index.") = True Then
                     MsgBox("Sheet1 not found.", , "Sheet1")
+                    xlbook1.Close()
+                    xlapp1.Quit()
                     EnableButton()
                     Exit Sub
                 End If

@@ -20,6 +20,8 @@ Public Class frmFilterMulti2Columns
         ' skipped.
         str = OpenFileDialog1.FileName
         txtfile.Text = str
+        ' A cancelled dialog or an unknown type leaves no source type from an earlier choice.
+        stype = ""
         ''File type checking 
         If str <> "" Then
             Try
@@ -49,6 +51,8 @@ Public Class frmFilterMulti2Columns
             SaveFileDialog1.ShowDialog()
             str = SaveFileDialog1.FileName
             txtsavefile.Text = str
+            ' A cancelled dialog or an unknown type leaves no output type from an earlier choice.
+            dtype = ""
             ''File type checking 
             If str <> "" Then
                 Try
@@ -103,10 +107,11 @@ Public Class frmFilterMulti2Columns
     ''' </summary>
     Private Sub ReadExcel()
         Try
+            ' The output Excel instances are started only for Excel output.
             Dim xlapp As New Microsoft.Office.Interop.Excel.Application
-            Dim xldummy As New Microsoft.Office.Interop.Excel.Application
-            Dim xlapp1 As New Microsoft.Office.Interop.Excel.Application
-            Dim xlapp2 As New Microsoft.Office.Interop.Excel.Application
+            Dim xldummy As Microsoft.Office.Interop.Excel.Application
+            Dim xlapp1 As Microsoft.Office.Interop.Excel.Application
+            Dim xlapp2 As Microsoft.Office.Interop.Excel.Application
             Dim xlbook, xldummybook, xlblockbook, xlallbook As Microsoft.Office.Interop.Excel.Workbook
             Dim xlactivesheet, xldummysheet, xlblocksheet, xlallsheet As Microsoft.Office.Interop.Excel.Worksheet
             ' These locals shadow the class fields str and strsub, so this routine leaves the
@@ -129,6 +134,8 @@ Public Class frmFilterMulti2Columns
             Catch ex As Exception
                 If ex.Message.Contains("Invalid index.") Then
                     MsgBox("Sheet1 not found.", 0, "Sheet1")
+                    xlbook.Close()
+                    xlapp.Quit()
                     Call EnableButton()
                     Exit Sub
                 End If
@@ -282,11 +289,14 @@ Public Class frmFilterMulti2Columns
 
                 ' Each output workbook is opened in its own Excel instance. Each instance is quit
                 ' after its book is saved and closed below.
+                xldummy = New Microsoft.Office.Interop.Excel.Application
                 xldummybook = xldummy.Workbooks.Open(txtsavefile.Text)
                 xldummysheet = xldummybook.ActiveSheet
 
+                xlapp1 = New Microsoft.Office.Interop.Excel.Application
                 xlblockbook = xlapp1.Workbooks.Open(blockfile)
                 xlblocksheet = xlblockbook.ActiveSheet
+                xlapp2 = New Microsoft.Office.Interop.Excel.Application
                 xlallbook = xlapp2.Workbooks.Open(allfile)
                 xlallsheet = xlallbook.ActiveSheet
 
@@ -480,9 +490,10 @@ Public Class frmFilterMulti2Columns
     Private Sub ReadText()
         Dim tarr(50) As String
         Dim row As Integer
-        Dim xlapp As New Microsoft.Office.Interop.Excel.Application
-        Dim xlapp1 As New Microsoft.Office.Interop.Excel.Application
-        Dim xlapp2 As New Microsoft.Office.Interop.Excel.Application
+        ' The output Excel instances are started only for Excel output.
+        Dim xlapp As Microsoft.Office.Interop.Excel.Application
+        Dim xlapp1 As Microsoft.Office.Interop.Excel.Application
+        Dim xlapp2 As Microsoft.Office.Interop.Excel.Application
         Dim dummyfilename As String
         Dim fis As System.IO.FileInfo
         Dim sr As System.IO.StreamReader = New System.IO.StreamReader(txtfile.Text)
@@ -592,10 +603,13 @@ Public Class frmFilterMulti2Columns
             fis.CopyTo(allfile, True)
 
             ' Here xlactivesheet is the clean output sheet, not the source sheet as in ReadExcel.
+            xlapp = New Microsoft.Office.Interop.Excel.Application
             xlbook = xlapp.Workbooks.Open(txtsavefile.Text)
             xlactivesheet = xlbook.ActiveSheet
+            xlapp1 = New Microsoft.Office.Interop.Excel.Application
             xlblockbook = xlapp1.Workbooks.Open(blockfile)
             xlblocksheet = xlblockbook.ActiveSheet
+            xlapp2 = New Microsoft.Office.Interop.Excel.Application
             xlallbook = xlapp2.Workbooks.Open(allfile)
             xlallsheet = xlallbook.ActiveSheet
             'Header
@@ -615,87 +629,66 @@ Public Class frmFilterMulti2Columns
             row2 = 2
             row3 = 2
             row4 = 2
-            Do While sr.EndOfStream <> True
-                str = sr.ReadLine
-                Dim buffer(50) As String
-                buffer = str.Split(",")
-                first = False
-                second = False
-                mobno1 = buffer(Asc(cmbto1.Text) - 65)
-                mobno2 = buffer(Asc(cmbto2.Text) - 65)
-                If Val(mobno1).ToString.Length = 10 Then
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
-                    com.Parameters.AddWithValue("@mobileno", mobno1)
-                    dr = com.ExecuteReader
-                    If dr.Read Then
+            ' The workbooks are saved after this Try even when a line fails, so rows already written
+            ' are kept.
+            Try
+                Do While sr.EndOfStream <> True
+                    str = sr.ReadLine
+                    Dim buffer(50) As String
+                    buffer = str.Split(",")
+                    first = False
+                    second = False
+                    mobno1 = buffer(Asc(cmbto1.Text) - 65)
+                    mobno2 = buffer(Asc(cmbto2.Text) - 65)
+                    If Val(mobno1).ToString.Length = 10 Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
+                        com.Parameters.AddWithValue("@mobileno", mobno1)
+                        dr = com.ExecuteReader
+                        If dr.Read Then
+                            first = True
+                        End If
+                        dr.Close()
+                    Else
                         first = True
                     End If
-                    dr.Close()
-                Else
-                    first = True
-                End If
 
-                If Val(mobno2).ToString.Length = 10 Then
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
-                    com.Parameters.AddWithValue("@mobileno", mobno2)
-                    dr = com.ExecuteReader
-                    If dr.Read Then
+                    If Val(mobno2).ToString.Length = 10 Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
+                        com.Parameters.AddWithValue("@mobileno", mobno2)
+                        dr = com.ExecuteReader
+                        If dr.Read Then
+                            second = True
+                        End If
+                        dr.Close()
+                    Else
                         second = True
                     End If
-                    dr.Close()
-                Else
-                    second = True
-                End If
-                ' The same four outcomes and colours as in ReadExcel apply, nested here as
-                ' If/Else.
-                If first = False And second = False Then
-                    col1 = 65
-                    For index = 0 To row
-                        xlactivesheet.Range(Chr(col1) & row4).Value = buffer(index)
-                        xlallsheet.Range(Chr(col1) & row2).Value = buffer(index)
-                        If Asc(cmbto2.Text) - 65 = index Then
-                            Dim rng1 As Microsoft.Office.Interop.Excel.Range
-                            rng1 = xlallsheet.Range(Chr(col1) & row2)
-                            rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
-                        End If
-                        If Asc(cmbto1.Text) - 65 = index Then
-                            Dim rng1 As Microsoft.Office.Interop.Excel.Range
-                            rng1 = xlallsheet.Range(Chr(col1) & row2)
-                            rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
-                        End If
-                        col1 = col1 + 1
-                    Next
-                    row4 = row4 + 1
-                    row2 = row2 + 1
-                Else
-                    If first = True And second = True Then
+                    ' The same four outcomes and colours as in ReadExcel apply, nested here as
+                    ' If/Else.
+                    If first = False And second = False Then
                         col1 = 65
                         For index = 0 To row
-                            xlblocksheet.Range(Chr(col1) & row3).Value = buffer(index)
+                            xlactivesheet.Range(Chr(col1) & row4).Value = buffer(index)
                             xlallsheet.Range(Chr(col1) & row2).Value = buffer(index)
                             If Asc(cmbto2.Text) - 65 = index Then
                                 Dim rng1 As Microsoft.Office.Interop.Excel.Range
                                 rng1 = xlallsheet.Range(Chr(col1) & row2)
-                                rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Red)
+                                rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
                             End If
                             If Asc(cmbto1.Text) - 65 = index Then
                                 Dim rng1 As Microsoft.Office.Interop.Excel.Range
                                 rng1 = xlallsheet.Range(Chr(col1) & row2)
-                                rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Red)
+                                rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
                             End If
                             col1 = col1 + 1
                         Next
-                        row3 = row3 + 1
+                        row4 = row4 + 1
                         row2 = row2 + 1
                     Else
-                        If first = False And second = True Then
+                        If first = True And second = True Then
                             col1 = 65
                             For index = 0 To row
-                                ' The blocked second column is left empty on the clean sheet but
-                                ' kept on the All_ sheet.
-                                If Asc(cmbto2.Text) - 65 <> index Then
-                                    xlactivesheet.Range(Chr(col1) & row4).Value = buffer(index)
-                                End If
+                                xlblocksheet.Range(Chr(col1) & row3).Value = buffer(index)
                                 xlallsheet.Range(Chr(col1) & row2).Value = buffer(index)
                                 If Asc(cmbto2.Text) - 65 = index Then
                                     Dim rng1 As Microsoft.Office.Interop.Excel.Range
@@ -705,28 +698,28 @@ Public Class frmFilterMulti2Columns
                                 If Asc(cmbto1.Text) - 65 = index Then
                                     Dim rng1 As Microsoft.Office.Interop.Excel.Range
                                     rng1 = xlallsheet.Range(Chr(col1) & row2)
-                                    rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
+                                    rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Red)
                                 End If
                                 col1 = col1 + 1
                             Next
-                            row4 = row4 + 1
+                            row3 = row3 + 1
                             row2 = row2 + 1
                         Else
-                            If first = True And second = False Then
+                            If first = False And second = True Then
                                 col1 = 65
                                 For index = 0 To row
-                                    ' The blocked first column is left empty on the clean sheet
-                                    ' but kept on the All_ sheet.
-                                    If Asc(cmbto1.Text) - 65 <> index Then
+                                    ' The blocked second column is left empty on the clean sheet but
+                                    ' kept on the All_ sheet.
+                                    If Asc(cmbto2.Text) - 65 <> index Then
                                         xlactivesheet.Range(Chr(col1) & row4).Value = buffer(index)
                                     End If
                                     xlallsheet.Range(Chr(col1) & row2).Value = buffer(index)
-                                    If Asc(cmbto1.Text) - 65 = index Then
+                                    If Asc(cmbto2.Text) - 65 = index Then
                                         Dim rng1 As Microsoft.Office.Interop.Excel.Range
                                         rng1 = xlallsheet.Range(Chr(col1) & row2)
                                         rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Red)
                                     End If
-                                    If Asc(cmbto2.Text) - 65 = index Then
+                                    If Asc(cmbto1.Text) - 65 = index Then
                                         Dim rng1 As Microsoft.Office.Interop.Excel.Range
                                         rng1 = xlallsheet.Range(Chr(col1) & row2)
                                         rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
@@ -735,11 +728,38 @@ Public Class frmFilterMulti2Columns
                                 Next
                                 row4 = row4 + 1
                                 row2 = row2 + 1
+                            Else
+                                If first = True And second = False Then
+                                    col1 = 65
+                                    For index = 0 To row
+                                        ' The blocked first column is left empty on the clean sheet
+                                        ' but kept on the All_ sheet.
+                                        If Asc(cmbto1.Text) - 65 <> index Then
+                                            xlactivesheet.Range(Chr(col1) & row4).Value = buffer(index)
+                                        End If
+                                        xlallsheet.Range(Chr(col1) & row2).Value = buffer(index)
+                                        If Asc(cmbto1.Text) - 65 = index Then
+                                            Dim rng1 As Microsoft.Office.Interop.Excel.Range
+                                            rng1 = xlallsheet.Range(Chr(col1) & row2)
+                                            rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Red)
+                                        End If
+                                        If Asc(cmbto2.Text) - 65 = index Then
+                                            Dim rng1 As Microsoft.Office.Interop.Excel.Range
+                                            rng1 = xlallsheet.Range(Chr(col1) & row2)
+                                            rng1.Font.Color = System.Drawing.ColorTranslator.ToOle(Color.Green)
+                                        End If
+                                        col1 = col1 + 1
+                                    Next
+                                    row4 = row4 + 1
+                                    row2 = row2 + 1
+                                End If
                             End If
                         End If
                     End If
-                End If
-            Loop
+                Loop
+            Catch ex As Exception
+                MsgBox(ex.Message + vbNewLine + ex.StackTrace, 0, "Error")
+            End Try
 
             xlbook.Save()
             xlbook.Close()

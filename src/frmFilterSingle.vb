@@ -15,6 +15,8 @@ Public Class frmFilterSingle
         OpenFileDialog1.ShowDialog()
         str = OpenFileDialog1.FileName
         txtfile.Text = str
+        ' A cancelled dialog or an unknown type leaves no source type from an earlier choice.
+        stype = ""
         If str <> "" Then
             Try
                 ' The extension is the text after the last dot, lowercased. For example,
@@ -40,6 +42,8 @@ Public Class frmFilterSingle
             SaveFileDialog1.ShowDialog()
             str = SaveFileDialog1.FileName
             txtsavefile.Text = str
+            ' A cancelled dialog or an unknown type leaves no output type from an earlier choice.
+            dtype = ""
             If str <> "" Then
                 Try
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
@@ -86,12 +90,12 @@ Public Class frmFilterSingle
     End Sub
     Private Sub ReadExcel()
 
-        ' Each workbook gets its own Excel instance: oExcel for the source and one for each
-        ' output.
+        ' Each workbook gets its own Excel instance: oExcel for the source and, for Excel output
+        ' only, one for each output.
         Dim oExcel As New Microsoft.Office.Interop.Excel.Application
-        Dim oExcel1 As New Microsoft.Office.Interop.Excel.Application
-        Dim oExcel2 As New Microsoft.Office.Interop.Excel.Application
-        Dim oExcel3 As New Microsoft.Office.Interop.Excel.Application
+        Dim oExcel1 As Microsoft.Office.Interop.Excel.Application
+        Dim oExcel2 As Microsoft.Office.Interop.Excel.Application
+        Dim oExcel3 As Microsoft.Office.Interop.Excel.Application
         Dim oBooks As Microsoft.Office.Interop.Excel.Workbook
         Dim oSheets As Microsoft.Office.Interop.Excel.Worksheet
         Try
@@ -100,11 +104,17 @@ Public Class frmFilterSingle
             ' and the run returns.
             oSheets = oBooks.Worksheets("Sheet1")
         Catch ex As Exception
+            ' A source that cannot be opened, or has no Sheet1, ends the run with its workbook
+            ' closed and Excel quit.
             If ex.Message.Contains("Invalid index.") Then
                 MsgBox("Sheet1 not found.", , "Sheet1")
-                EnableButton()
-                Return
+            Else
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
             End If
+            If oBooks IsNot Nothing Then oBooks.Close()
+            oExcel.Quit()
+            EnableButton()
+            Return
         End Try
 
         Dim Chk As Double
@@ -122,45 +132,51 @@ Public Class frmFilterSingle
             swblock.WriteLine("Mobileno")
             swerror = New StreamWriter(errorfile, False)
             swerror.WriteLine("Mobileno")
-            ' Row 1 of the source is skipped as a header. Reading stops at the first empty cell in
-            ' column A, so numbers after a gap are never read.
-            While oSheets.Range("A" & srow).Value() <> Nothing
+            ' The writers are closed after this Try even when a number fails, so lines already
+            ' written are kept.
+            Try
+                ' Row 1 of the source is skipped as a header. Reading stops at the first empty cell
+                ' in column A, so numbers after a gap are never read.
+                While oSheets.Range("A" & srow).Value() <> Nothing
 
-                ' DoEvents keeps the form responsive during the loop. Start is already disabled,
-                ' so a second run cannot begin from that button.
-                Application.DoEvents()
-                str = oSheets.Range("A" & srow).Value()
+                    ' DoEvents keeps the form responsive during the loop. Start is already disabled,
+                    ' so a second run cannot begin from that button.
+                    Application.DoEvents()
+                    str = oSheets.Range("A" & srow).Value()
 
 
-                ' Val reads the leading number, and only a value that prints as exactly 10
-                ' characters is looked up. For example, "9876543210" becomes 9876543210, which has
-                ' 10 characters. "12345" goes to the error output, and so does a leading zero,
-                ' because "0987654321" becomes 987654321, which has 9 characters. The original
-                ' text in str, not Chk, is what gets queried and written.
-                Chk = Val(str)
+                    ' Val reads the leading number, and only a value that prints as exactly 10
+                    ' characters is looked up. For example, "9876543210" becomes 9876543210, which
+                    ' has 10 characters. "12345" goes to the error output, and so does a leading
+                    ' zero, because "0987654321" becomes 987654321, which has 9 characters. The
+                    ' original text in str, not Chk, is what gets queried and written.
+                    Chk = Val(str)
 
-                If Chk.ToString.Length = 10 Then
+                    If Chk.ToString.Length = 10 Then
 
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    ' 14400 seconds is 4 hours per lookup.
-                    com.CommandTimeout = 14400
-                    ' Any matching row marks the number as blocked. The reader is closed before
-                    ' the next number because the connection allows only one open reader at a
-                    ' time.
-                    dr = com.ExecuteReader()
-                    If dr.Read() = False Then
-                        sw.WriteLine(str)
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        ' 14400 seconds is 4 hours per lookup.
+                        com.CommandTimeout = 14400
+                        ' Any matching row marks the number as blocked. The reader is closed before
+                        ' the next number because the connection allows only one open reader at a
+                        ' time.
+                        dr = com.ExecuteReader()
+                        If dr.Read() = False Then
+                            sw.WriteLine(str)
 
+                        Else
+                            swblock.WriteLine(str)
+                        End If
+                        dr.Close()
                     Else
-                        swblock.WriteLine(str)
+                        swerror.WriteLine(str)
                     End If
-                    dr.Close()
-                Else
-                    swerror.WriteLine(str)
-                End If
-                srow += 1
-            End While
+                    srow += 1
+                End While
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+            End Try
 
             sw.Close()
             swblock.Close()
@@ -193,10 +209,13 @@ Public Class frmFilterSingle
 
 
 
+            oExcel1 = New Microsoft.Office.Interop.Excel.Application
             oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
             oSheets1 = oBooks1.ActiveSheet
+            oExcel2 = New Microsoft.Office.Interop.Excel.Application
             oBooks2 = oExcel2.Workbooks.Open(blockfile)
             oSheets2 = oBooks2.ActiveSheet
+            oExcel3 = New Microsoft.Office.Interop.Excel.Application
             oBooks3 = oExcel3.Workbooks.Open(errorfile)
             oSheets3 = oBooks3.ActiveSheet
             rowcount1 = 2
@@ -282,9 +301,10 @@ Public Class frmFilterSingle
     End Sub
 
     Private Sub ReadText()
-        Dim oExcel1 As New Microsoft.Office.Interop.Excel.Application
-        Dim oExcel2 As New Microsoft.Office.Interop.Excel.Application
-        Dim oExcel3 As New Microsoft.Office.Interop.Excel.Application
+        ' The output Excel instances are started only for Excel output.
+        Dim oExcel1 As Microsoft.Office.Interop.Excel.Application
+        Dim oExcel2 As Microsoft.Office.Interop.Excel.Application
+        Dim oExcel3 As Microsoft.Office.Interop.Excel.Application
 
         Dim oBooks1 As Microsoft.Office.Interop.Excel.Workbook
         Dim oSheets1 As Microsoft.Office.Interop.Excel.Worksheet
@@ -362,10 +382,13 @@ Public Class frmFilterSingle
             fi.CopyTo(blockfile, True)
             fi.CopyTo(errorfile, True)
 
+            oExcel1 = New Microsoft.Office.Interop.Excel.Application
             oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
             oSheets1 = oBooks1.ActiveSheet
+            oExcel2 = New Microsoft.Office.Interop.Excel.Application
             oBooks2 = oExcel2.Workbooks.Open(blockfile)
             oSheets2 = oBooks2.ActiveSheet
+            oExcel3 = New Microsoft.Office.Interop.Excel.Application
             oBooks3 = oExcel3.Workbooks.Open(errorfile)
             oSheets3 = oBooks3.ActiveSheet
 
@@ -374,43 +397,49 @@ Public Class frmFilterSingle
             rowcount3 = 2
             rowcount = 2
 
-            Dim Chk As Double
-            While sr.EndOfStream = False
+            ' The outputs are saved after this Try even when a line fails, so rows already written
+            ' are kept.
+            Try
+                Dim Chk As Double
+                While sr.EndOfStream = False
 
-                Application.DoEvents()
-                str = sr.ReadLine
+                    Application.DoEvents()
+                    str = sr.ReadLine
 
-                Chk = Val(str)
+                    Chk = Val(str)
 
-                If Chk.ToString.Length = 10 Then
+                    If Chk.ToString.Length = 10 Then
 
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    com.CommandTimeout = 14400
-                    dr = com.ExecuteReader
-                    If dr.Read() = False Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        com.CommandTimeout = 14400
+                        dr = com.ExecuteReader
+                        If dr.Read() = False Then
 
 
-                        oSheets1.Range("A" & rowcount1).Value = str
-                        rowcount1 += 1
+                            oSheets1.Range("A" & rowcount1).Value = str
+                            rowcount1 += 1
+
+
+                        Else
+
+                            oSheets2.Range("A" & rowcount2).Value = str
+                            rowcount2 += 1
+                        End If
+
+                        dr.Close()
 
 
                     Else
 
-                        oSheets2.Range("A" & rowcount2).Value = str
-                        rowcount2 += 1
+                        oSheets3.Range("A" & rowcount3).Value = str
+                        rowcount3 += 1
                     End If
-
-                    dr.Close()
-
-
-                Else
-
-                    oSheets3.Range("A" & rowcount3).Value = str
-                    rowcount3 += 1
-                End If
-                rowcount += 1
-            End While
+                    rowcount += 1
+                End While
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+            End Try
 
             oBooks1.Save()
             oBooks1.Close()

@@ -11,11 +11,12 @@ Public Class frmFilterSingleWithInfo
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         OpenFileDialog1.Filter = "Excel,CSV & Text (*.xls;*.xlsx;*.csv;*.txt)|*.xls;*.xlsx;*.csv;*.txt"
         OpenFileDialog1.FileName = ""
-        ' On cancel FileName stays empty, so the type check below is skipped and any earlier stype
-        ' stays set.
+        ' On cancel FileName stays empty, so the type check below is skipped and stype stays empty,
+        ' as it does for an unknown type.
         OpenFileDialog1.ShowDialog()
         str = OpenFileDialog1.FileName
         txtfile.Text = str
+        stype = ""
         If str <> "" Then
             Try
                 ' The extension is the text after the last dot, compared in lower case. For
@@ -41,6 +42,8 @@ Public Class frmFilterSingleWithInfo
             SaveFileDialog1.ShowDialog()
             str = SaveFileDialog1.FileName
             txtsavefile.Text = str
+            ' A cancelled dialog or an unknown type leaves no output type from an earlier choice.
+            dtype = ""
             If str <> "" Then
                 Try
                     If str.Substring(str.LastIndexOf(".") + 1).ToLower = "txt" Or str.Substring(str.LastIndexOf(".") + 1).ToLower = "csv" Then
@@ -84,10 +87,11 @@ Public Class frmFilterSingleWithInfo
     ''' instance.
     ''' </summary>
     Private Sub ReadExcel()
+        ' The output Excel instances are started only for Excel output.
         Dim xlapp As New excel.Application
-        Dim xlapp1 As New excel.Application
-        Dim xlapp2 As New excel.Application
-        Dim xlapp3 As New excel.Application
+        Dim xlapp1 As excel.Application
+        Dim xlapp2 As excel.Application
+        Dim xlapp3 As excel.Application
 
         Dim xlwork As excel.Workbook
         Dim xlsheet As excel.Worksheet
@@ -103,11 +107,16 @@ Public Class frmFilterSingleWithInfo
             xlwork = xlapp.Workbooks.Open(txtfile.Text)
             xlsheet = xlwork.Worksheets.Item("Sheet1")
         Catch ex As Exception
-            ' Only a missing Sheet1 ends the run here.
+            ' A source that cannot be opened, or has no Sheet1, ends the run with its workbook
+            ' closed and Excel quit.
             If ex.Message.Contains("Invalid index.") Then
                 MsgBox("Sheet1 not found.", vbOKOnly, "Sheet1")
-                Return
+            Else
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
             End If
+            If xlwork IsNot Nothing Then xlwork.Close()
+            xlapp.Quit()
+            Return
         End Try
         Dim row As Integer = 2
         If dtype = "Text" Then
@@ -118,59 +127,66 @@ Public Class frmFilterSingleWithInfo
             Dim writer2 As New StreamWriter(errorfile, False)
             writer2.WriteLine("Mobileno")
 
-            ' The loop stops at the first empty cell in column A, so a blank row ends the run even
-            ' if numbers follow it.
-            Do Until xlsheet.Range("A" & row).Value = Nothing
-                Windows.Forms.Application.DoEvents()
-                str = xlsheet.Range("A" & row).Value
-                newstr = ""
-                ' A number is valid only if Val gives exactly 10 digits. Leading zeros and
-                ' prefixes change the count: "0987654321" gives 987654321, which has 9 digits, and
-                ' "+919876543210" gives 12 digits. Both go to the error file.
-                If Val(str).ToString.Length = 10 Then
-                    ' Any matching row in blocknumbers marks the number as blocked.
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    dr = com.ExecuteReader
-                    If dr.Read = False Then
-                        dr.Close()
-                        newstr = str
-                        ' Series info is matched on the first four characters of the number. For
-                        ' example "9876543210" is looked up as SeriesNo "9876".
-                        com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
-                        com1.Parameters.AddWithValue("@mobileno", str)
-                        dr1 = com1.ExecuteReader
-                        If dr1.Read Then
-                            ' Columns 1 and 2 are read by position from select *, so the table's
-                            ' column order sets what lands under Operator Code and Service Area
-                            ' Code.
-                            If dr1.Item(1).ToString <> "" Then
-                                newstr &= "," & dr1.Item(1)
+            ' If the loop fails, the message is shown and the writers are still closed, so lines
+            ' already written are kept.
+            Try
+                ' The loop stops at the first empty cell in column A, so a blank row ends the run
+                ' even if numbers follow it.
+                Do Until xlsheet.Range("A" & row).Value = Nothing
+                    Windows.Forms.Application.DoEvents()
+                    str = xlsheet.Range("A" & row).Value
+                    newstr = ""
+                    ' A number is valid only if Val gives exactly 10 digits. Leading zeros and
+                    ' prefixes change the count: "0987654321" gives 987654321, which has 9 digits,
+                    ' and "+919876543210" gives 12 digits. Both go to the error file.
+                    If Val(str).ToString.Length = 10 Then
+                        ' Any matching row in blocknumbers marks the number as blocked.
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        dr = com.ExecuteReader
+                        If dr.Read = False Then
+                            dr.Close()
+                            newstr = str
+                            ' Series info is matched on the first four characters of the number. For
+                            ' example "9876543210" is looked up as SeriesNo "9876".
+                            com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
+                            com1.Parameters.AddWithValue("@mobileno", str)
+                            dr1 = com1.ExecuteReader
+                            If dr1.Read Then
+                                ' Columns 1 and 2 are read by position from select *, so the table's
+                                ' column order sets what lands under Operator Code and Service Area
+                                ' Code.
+                                If dr1.Item(1).ToString <> "" Then
+                                    newstr &= "," & dr1.Item(1)
+                                Else
+                                    ' The comma is still written so every line keeps three fields,
+                                    ' for example "9876543210,,".
+                                    newstr &= ","
+                                End If
+                                If dr1.Item(2).ToString <> "" Then
+                                    newstr &= "," & dr1.Item(2)
+                                Else
+                                    newstr &= ","
+                                End If
                             Else
-                                ' The comma is still written so every line keeps three fields, for
-                                ' example "9876543210,,".
-                                newstr &= ","
+                                ' With no series row, both info fields are left empty.
+                                newstr &= ",,"
                             End If
-                            If dr1.Item(2).ToString <> "" Then
-                                newstr &= "," & dr1.Item(2)
-                            Else
-                                newstr &= ","
-                            End If
+                            dr1.Close()
+                            writer.WriteLine(newstr)
                         Else
-                            ' With no series row, both info fields are left empty.
-                            newstr &= ",,"
+                            writer1.WriteLine(str)
                         End If
-                        dr1.Close()
-                        writer.WriteLine(newstr)
+                        dr.Close()
                     Else
-                        writer1.WriteLine(str)
+                        writer2.WriteLine(str)
                     End If
-                    dr.Close()
-                Else
-                    writer2.WriteLine(str)
-                End If
-                row += 1
-            Loop
+                    row += 1
+                Loop
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
+            End Try
+
             writer.Close()
             writer1.Close()
             writer2.Close()
@@ -188,12 +204,15 @@ Public Class frmFilterSingleWithInfo
             xlfile.CopyTo(blockfile, True)
             xlfile.CopyTo(errorfile, True)
 
+            xlapp1 = New excel.Application
             xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
             xlsheet1 = xlwork1.ActiveSheet
 
+            xlapp2 = New excel.Application
             xlwork2 = xlapp2.Workbooks.Open(blockfile)
             xlsheet2 = xlwork2.ActiveSheet
 
+            xlapp3 = New excel.Application
             xlwork3 = xlapp3.Workbooks.Open(errorfile)
             xlsheet3 = xlwork3.ActiveSheet
             ' Each output sheet has its own next-row counter. Data starts at row 2, below the
@@ -274,9 +293,10 @@ Public Class frmFilterSingleWithInfo
     ''' file. A blank line goes there too.
     ''' </summary>
     Private Sub ReadText()
-        Dim xlapp1 As New excel.Application
-        Dim xlapp2 As New excel.Application
-        Dim xlapp3 As New excel.Application
+        ' The output Excel instances are started only for Excel output.
+        Dim xlapp1 As excel.Application
+        Dim xlapp2 As excel.Application
+        Dim xlapp3 As excel.Application
 
         Dim xlwork1 As excel.Workbook
         Dim xlsheet1 As excel.Worksheet
@@ -355,12 +375,15 @@ Public Class frmFilterSingleWithInfo
             xlfile.CopyTo(blockfile, True)
             xlfile.CopyTo(errorfile, True)
 
+            xlapp1 = New excel.Application
             xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
             xlsheet1 = xlwork1.ActiveSheet
 
+            xlapp2 = New excel.Application
             xlwork2 = xlapp2.Workbooks.Open(blockfile)
             xlsheet2 = xlwork2.ActiveSheet
 
+            xlapp3 = New excel.Application
             xlwork3 = xlapp3.Workbooks.Open(errorfile)
             xlsheet3 = xlwork3.ActiveSheet
             Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2

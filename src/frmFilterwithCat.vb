@@ -115,14 +115,17 @@ Public Class frmFilterwithCat
                     subquery = subquery & " Pref7='True' "
             End Select
         Next
-        Dim r As System.IO.StreamReader = New System.IO.StreamReader(txtfile.Text)
-        ' The first line of the source file is skipped as a header. The output writes its own
-        ' header instead.
-        r.ReadLine()
-        ' An existing file at this path is overwritten.
-        Dim w As System.IO.StreamWriter = New System.IO.StreamWriter(txtsavefile.Text)
-        w.WriteLine("Mobile No")
+        Dim r As System.IO.StreamReader = Nothing
+        Dim w As System.IO.StreamWriter = Nothing
+        ' Opening the files is inside the Try, so a missing or empty path is reported.
         Try
+            r = New System.IO.StreamReader(txtfile.Text)
+            ' The first line of the source file is skipped as a header. The output writes its own
+            ' header instead.
+            r.ReadLine()
+            ' An existing file at this path is overwritten.
+            w = New System.IO.StreamWriter(txtsavefile.Text)
+            w.WriteLine("Mobile No")
             Do While r.EndOfStream = False
                 ' This keeps the form responsive during one query round trip per line.
                 Application.DoEvents()
@@ -170,6 +173,9 @@ Public Class frmFilterwithCat
             MsgBox("Filter Complete.", MsgBoxStyle.OkOnly, "Filter")
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+            ' A failed run still closes the files, so the lines already written are kept.
+            If r IsNot Nothing Then r.Close()
+            If w IsNot Nothing Then w.Close()
         End Try
     End Sub
 

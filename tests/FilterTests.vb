@@ -34,6 +34,15 @@ Public Class FilterTests
         Return file
     End Function
 
+    ''' <summary>
+    ''' A file with a workbook's extension that holds no workbook.
+    ''' </summary>
+    Private Shared Function Corrupt(ByVal folder As String) As String
+        Dim file = Path.Combine(folder, "bad.xls")
+        System.IO.File.WriteAllText(file, "not a workbook")
+        Return file
+    End Function
+
     Private Shared Sub Block(ParamArray numbers As String())
         Sql("truncate table blocknumbers", "insert into blocknumbers values ('" & String.Join("'), ('", numbers) & "')")
     End Sub
@@ -57,11 +66,12 @@ Public Class FilterTests
         Dim folder = NewFolder()
         WriteSheet(Path.Combine(folder, "in.xlsx"), {"Mobile"}, {9876543210.0}, {9123456789.0}, {"98765abc"})
         Dim form As New frmFilterSingle
-        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, WithoutSheet1(folder), Path.Combine(folder, "out.xlsx"), Path.Combine(folder, "in.xlsx"))
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, WithoutSheet1(folder), Path.Combine(folder, "out.xlsx"), Corrupt(folder), Path.Combine(folder, "in.xlsx"))
         Assert.Equal({"Mobile No", "9123456789"}, ReadSheet(Path.Combine(folder, "out.xlsx")))
         Assert.Equal({"Mobile No", "9876543210"}, ReadSheet(Path.Combine(folder, "Block_out.xlsx")))
         Assert.Equal({"Mobile No", "98765abc"}, ReadSheet(Path.Combine(folder, "Error_out.xlsx")))
         Assert.Equal("Sheet1 not found.", Messages.First())
+        Assert.Equal(3, Messages.Count)
     End Sub
 
     <Fact>
@@ -97,6 +107,14 @@ Public Class FilterTests
         Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.csv"), Path.Combine(folder, "out.csv"))
         Assert.Equal({"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Tom,,9000000002", "Kim,9000000003,"}, File.ReadAllLines(Path.Combine(folder, "out.csv")))
         Assert.Equal({"Name,Mobile,Landline", "Sam,9876543210,9812345678"}, File.ReadAllLines(Path.Combine(folder, "Block_out.csv")))
+        File.AppendAllLines(Path.Combine(folder, "in.csv"), {"Bob,9000000004"})
+        form = New frmFilterMulti2Columns
+        form.cmbto1.Text = "B"
+        form.cmbto2.Text = "C"
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.csv"), Path.Combine(folder, "short.xls"))
+        Assert.True(form.cmdstart.Enabled)
+        Assert.Equal({"Name,Mobile,Landline", "Ram,9123456789,9000000001", "Tom,,9000000002", "Kim,9000000003"}, ReadSheet(Path.Combine(folder, "short.xls")))
+        Assert.StartsWith("Index was outside the bounds of the array.", Messages.First())
     End Sub
 
     <Fact>
@@ -109,7 +127,8 @@ Public Class FilterTests
         Dim form As New frmFilterSingleWithInfo
         Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.txt"), Path.Combine(folder, "out.txt"))
         form = New frmFilterSingleWithInfo
-        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.xlsx"), Path.Combine(folder, "out.xlsx"))
+        Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Corrupt(folder), Path.Combine(folder, "out.xlsx"), Path.Combine(folder, "in.xlsx"))
+        Assert.Equal(2, Messages.Count)
         Assert.Equal({"Mobileno,Operator Code,Service Area Code", "9123456789,AT,DL", "9812345678,,"}, File.ReadAllLines(Path.Combine(folder, "out.txt")))
         Assert.Equal({"Mobileno", "9876543210"}, File.ReadAllLines(Path.Combine(folder, "Block_out.txt")))
         Assert.Equal({"Mobileno", "12345"}, File.ReadAllLines(Path.Combine(folder, "Error_out.txt")))
@@ -124,10 +143,37 @@ Public Class FilterTests
         Sql("truncate table blocknoinfo", "insert into blocknoinfo values ('DL','9876543210','True','False','False','False','False','False','False','A','Mobile')")
         Dim folder = NewFolder()
         File.WriteAllLines(Path.Combine(folder, "in.txt"), {"Mobile", "9876543210", "9812345678", "9123456789"})
+        Dim blank As New frmFilterwithCat
+        Run(Sub()
+                blank.Show()
+                blank.cmdstart.PerformClick()
+                blank.Close()
+            End Sub)
+        Assert.Contains("Empty path", Messages.Single())
         Dim form As New frmFilterwithCat
         form.chkListbox.SetItemChecked(0, True)
         Filter(form, form.cmdbrowse, form.cmdsave, form.cmdstart, Path.Combine(folder, "in.txt"), Path.Combine(folder, "out.txt"))
         Assert.Equal({"Mobile No", "9876543210", "9123456789"}, File.ReadAllLines(Path.Combine(folder, "out.txt")))
         Assert.Equal({"Filter Complete."}, Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledSourceOrOutputLeavesNoEarlierChoiceForStart()
+        Block("9876543210")
+        Dim folder = NewFolder(), source = Path.Combine(folder, "in.csv")
+        File.WriteAllLines(source, {"Mobile,Landline", "9123456789,9000000001"})
+        Dim plain As New frmFilterSingle, info As New frmFilterSingleWithInfo, multi As New frmFilterMulti2Columns, again As New frmFilterSingle
+        multi.cmbto1.Text = "A"
+        multi.cmbto2.Text = "B"
+        ' Each window runs once, then its source is browsed again and the dialog cancelled.
+        Filter(plain, plain.cmdbrowse, plain.cmdsave, plain.cmdstart, source, Path.Combine(folder, "plain.csv"), "")
+        Assert.Single(Messages)
+        Filter(info, info.cmdbrowse, info.cmdsave, info.cmdstart, source, Path.Combine(folder, "info.csv"), "")
+        Assert.Single(Messages)
+        Filter(multi, multi.cmdbrowse, multi.cmdsave, multi.cmdstart, source, Path.Combine(folder, "multi.csv"), "")
+        Assert.Single(Messages)
+        ' Filter takes the save button first here, so it is the output that is cancelled.
+        Filter(again, again.cmdsave, again.cmdbrowse, again.cmdstart, Path.Combine(folder, "again.csv"), source, "")
+        Assert.True(again.cmdstart.Enabled)
     End Sub
 End Class
