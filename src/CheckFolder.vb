@@ -23,7 +23,8 @@ Public Class CheckFolder
         ' The connection is opened once here and reused for every lookup in the loop below.
         tcon1.Open()
         ' This polls the source folder without end. The only ways out are the flg(myno) checks,
-        ' which run after each file, after each pass, and after an error.
+        ' which run after each file, after each pass, and after an error; each closes the
+        ' connection.
         While True
             Try
                 d = New IO.DirectoryInfo(myspath)
@@ -57,15 +58,18 @@ Public Class CheckFolder
                             IO.File.Move(sfpath, bfpath)
                         End If
                         If flg(myno) = True Then
+                            tcon1.Close()
                             Exit Sub
                         End If
                         i = i + 1
                     End While
                     If flg(myno) = True Then
+                        tcon1.Close()
                         Exit Sub
                     End If
                 End If
                 If flg(myno) = True Then
+                    tcon1.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -77,6 +81,7 @@ Public Class CheckFolder
                 End If
             End Try
         End While
+        tcon1.Close()
     End Sub
     Public Sub CheckMobile()
         filename1 = filename

@@ -111,18 +111,22 @@ Partial Public Class frmContactSearch
     Private Sub WriteTextPartial()
         ' This constructor creates the file, or overwrites it if it already exists.
         Dim sw As StreamWriter = New StreamWriter(str)
-        sw.WriteLine("Mobile No")
-        com = New MySqlCommand(nquery, con)
-        com.Parameters.AddWithValue("@group", cmbgroup.Text)
-        com.CommandTimeout = 14400
-        dr = com.ExecuteReader
-        While dr.Read
-            sw.WriteLine(dr(0))
-        End While
-        ' The reader is closed before the delete command runs, because a MySQL connection allows
-        ' only one open reader at a time.
-        dr.Close()
-        sw.Close()
+        Try
+            sw.WriteLine("Mobile No")
+            com = New MySqlCommand(nquery, con)
+            com.Parameters.AddWithValue("@group", cmbgroup.Text)
+            com.CommandTimeout = 14400
+            dr = com.ExecuteReader
+            While dr.Read
+                sw.WriteLine(dr(0))
+            End While
+        Finally
+            ' The reader is closed before the delete command runs, because a MySQL connection
+            ' allows only one open reader at a time. A failed export closes it and the file too,
+            ' and skips the delete.
+            dr.Close()
+            sw.Close()
+        End Try
         If ptype = "Delete" Then
             ' The delete reuses nquery as a subquery, so it removes the same numbers that were
             ' just written. The one @group value fills both the outer filter and the inner one.

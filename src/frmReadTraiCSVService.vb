@@ -202,13 +202,13 @@ Public Class frmReadTraiCSVService
         ' 14400 seconds gives each statement up to four hours.
         com4.CommandTimeout = 14400
         com4.ExecuteNonQuery()
-        txtlog.Text = txtlog.Text.Insert(0, cmdtext & " Executed Successfully" & vbCrLf)
+        txtlog.Text = txtlog.Text & cmdtext & " Executed Successfully" & vbCrLf
 
         cmdtext = "truncate table blocknoinfo"
         com4 = New MySql.Data.MySqlClient.MySqlCommand(cmdtext, con)
         com4.CommandTimeout = 14400
         com4.ExecuteNonQuery()
-        txtlog.Text = txtlog.Text.Insert(0, cmdtext & " Executed Successfully" & vbCrLf)
+        txtlog.Text = txtlog.Text & cmdtext & " Executed Successfully" & vbCrLf
 
         cmdtext = "truncate table blocknumbers"
         com4 = New MySql.Data.MySqlClient.MySqlCommand(cmdtext, con)
