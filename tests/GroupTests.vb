@@ -139,7 +139,7 @@ Public Class GroupTests
     <Fact>
     Public Sub ServiceAreaContactsExportsBySeriesAndFilterARangeAndCopiesToAGroup()
         FillGroups()
-        Dim series = Saved("txt"), range = Saved("txt"), withCat = Saved("txt")
+        Dim series = Saved("txt"), again = Saved("txt"), range = Saved("txt"), withCat = Saved("txt"), none = Saved("txt"), blocked = Saved("txt")
         Dim panelOnTop As Boolean, panels = ""
         Run(Sub()
                 Dim form As New frmContactSearch
@@ -147,6 +147,8 @@ Public Class GroupTests
                 form.cmbgroup.Text = "Sales"
                 ChooseSeries(form.cmbarea, form.chklstseries, "9876", "9123")
                 form.rdondnc.Checked = True
+                form.cmdexport.PerformClick()
+                ChooseSeries(form.cmbarea, form.chklstseries, "9812")
                 form.cmdexport.PerformClick()
                 ChooseSeries(form.cmbarea, form.chklstseries)
                 form.cmdcopy.PerformClick()
@@ -165,6 +167,12 @@ Public Class GroupTests
                 form.cmdstart.PerformClick()
                 form.cmbtogroup.Text = New String("x"c, 60)
                 form.cmdstart.PerformClick()
+                ChooseSeries(form.cmbarea, form.chklstseries, "9812")
+                form.rdoallowed.Checked = True
+                form.cmdexportdelete.PerformClick()
+                ChooseSeries(form.cmbarea, form.chklstseries, "9876")
+                form.rdondnc.Checked = True
+                form.cmdexportdelete.PerformClick()
                 form.rdopartial.Checked = True
                 form.cmdexportdelete.PerformClick()
                 panels = $"{form.Panel1.Visible} {form.Panel3.Visible}"
@@ -173,14 +181,18 @@ Public Class GroupTests
                 form.Close()
             End Sub)
         Assert.Equal({"Mobile No", "9876543210"}, File.ReadAllLines(series))
+        Assert.Equal({"Mobile No", "9812345678"}, File.ReadAllLines(again))
+        Assert.Equal({"Mobile No"}, File.ReadAllLines(none))
+        Assert.Equal({"Mobile No", "9876543210"}, File.ReadAllLines(blocked))
+        Assert.Equal({"9123456789", "9812345678"}, Rows("select mobileno from contacts where groupname='Sales' order by mobileno"))
         Assert.True(panelOnTop)
         Assert.Equal("False True, True False", panels)
         Assert.Equal({"Mobile No", "9123456789", "9812345678"}, File.ReadAllLines(range))
         Assert.Equal({"Mobile No", "9000000001"}, File.ReadAllLines(withCat))
         Assert.Equal({"9123456789", "9812345678", "9876543210"}, Rows("select mobileno from contacts where groupname='Leads' order by mobileno"))
-        Assert.Equal({"Export Complete", "Export Complete", "Export and Delete Complete", "Contacts Inserted into Leads Successfully."}, Messages.Take(4))
-        Assert.StartsWith("Data too long", Messages.Last())
-        Assert.Equal(5, Messages.Count)
+        Assert.Equal({"Export Complete", "Export Complete", "Export Complete", "Export and Delete Complete", "Contacts Inserted into Leads Successfully."}, Messages.Take(5))
+        Assert.StartsWith("Data too long", Messages(5))
+        Assert.Equal({"Export and Delete Complete", "Export and Delete Complete"}, Messages.Skip(6))
     End Sub
 
     <Fact>
@@ -226,7 +238,7 @@ Public Class GroupTests
         Run(Sub()
                 Dim form As New frmMobileSeries
                 form.Show()
-                For Each series In {"9876, 9812", "9812"}
+                For Each series In {"9876, 9812", "9812", "9123"}
                     form.cmdadd.PerformClick()
                     form.cmbarea.Text = Delhi
                     form.txtseries.Text = series
@@ -237,7 +249,7 @@ Public Class GroupTests
                 form.cmddelete.PerformClick()
                 form.Close()
             End Sub)
-        Assert.Equal({Delhi & " 9812"}, Rows("select concat(ServiceArea,' ',Series) from ServiceSeries"))
-        Assert.Equal({"Record Saved", "Series Already Exist.", "Record Deleted"}, Messages)
+        Assert.Equal({Delhi & " 9123", Delhi & " 9812"}, Rows("select concat(ServiceArea,' ',Series) from ServiceSeries order by Series"))
+        Assert.Equal({"Record Saved", "Series Already Exist.", "Record Saved", "Record Deleted"}, Messages)
     End Sub
 End Class
