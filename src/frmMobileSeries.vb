@@ -76,6 +76,8 @@ Public Class frmMobileSeries
         ' entry being added. Delete then works on these values.
         If cmdsave.Enabled = False Then
             pos = dgarea.CurrentRowIndex
+            ' The grid's empty new row, the only one while the table has no rows, holds no series.
+            If pos < 0 Or pos >= CType(dgarea.DataSource, DataTable).Rows.Count Then Exit Sub
             cmbarea.Text = dgarea.Item(pos, 0)
             txtseries.Text = dgarea.Item(pos, 1)
         End If
@@ -100,53 +102,59 @@ Public Class frmMobileSeries
         Dim x(200) As String
         Dim y As String
         Dim i As Integer
-        ' A comma means a list. Each piece is trimmed and inserted only if this area does not
-        ' already hold it, and existing ones are skipped without a message.
-        If txtseries.Text.Contains(",") = True Then
-            x = txtseries.Text.Split(",")
-            For i = 0 To UBound(x)
-                y = Trim(x(i))
+        Try
+            ' A comma means a list. Each piece is trimmed and inserted only if this area does not
+            ' already hold it, and existing ones are skipped without a message.
+            If txtseries.Text.Contains(",") = True Then
+                x = txtseries.Text.Split(",")
+                For i = 0 To UBound(x)
+                    y = Trim(x(i))
+                    com = New MySql.Data.MySqlClient.MySqlCommand("select * from ServiceSeries where servicearea=@area and series=@series ", con)
+                    com.Parameters.AddWithValue("@area", cmbarea.Text)
+                    com.Parameters.AddWithValue("@series", y)
+                    dr = com.ExecuteReader
+                    If dr.HasRows = False Then
+                        dr.Close()
+                        ' The insert gives no column list, so the table must have exactly two
+                        ' columns, area then series.
+                        com = New MySql.Data.MySqlClient.MySqlCommand("insert into ServiceSeries values (@area,@series) ", con)
+                        com.Parameters.AddWithValue("@area", cmbarea.Text)
+                        com.Parameters.AddWithValue("@series", y)
+                        com.ExecuteNonQuery()
+                    End If
+                    dr.Close()
+                Next
+                MsgBox("Record Saved", , "Insert Record")
+            Else
+                ' A single series is stored as typed, without trimming.
                 com = New MySql.Data.MySqlClient.MySqlCommand("select * from ServiceSeries where servicearea=@area and series=@series ", con)
                 com.Parameters.AddWithValue("@area", cmbarea.Text)
-                com.Parameters.AddWithValue("@series", y)
+                com.Parameters.AddWithValue("@series", txtseries.Text)
                 dr = com.ExecuteReader
                 If dr.HasRows = False Then
                     dr.Close()
-                    ' The insert gives no column list, so the table must have exactly two columns,
-                    ' area then series.
                     com = New MySql.Data.MySqlClient.MySqlCommand("insert into ServiceSeries values (@area,@series) ", con)
                     com.Parameters.AddWithValue("@area", cmbarea.Text)
-                    com.Parameters.AddWithValue("@series", y)
+                    com.Parameters.AddWithValue("@series", txtseries.Text)
                     com.ExecuteNonQuery()
+                    MsgBox("Record Saved", , "Insert Record")
+                Else
+                    MsgBox("Series Already Exist.")
                 End If
                 dr.Close()
-            Next
-            MsgBox("Record Saved", , "Insert Record")
-        Else
-            ' A single series is stored as typed, without trimming.
-            com = New MySql.Data.MySqlClient.MySqlCommand("select * from ServiceSeries where servicearea=@area and series=@series ", con)
-            com.Parameters.AddWithValue("@area", cmbarea.Text)
-            com.Parameters.AddWithValue("@series", txtseries.Text)
-            dr = com.ExecuteReader
-            If dr.HasRows = False Then
-                dr.Close()
-                com = New MySql.Data.MySqlClient.MySqlCommand("insert into ServiceSeries values (@area,@series) ", con)
-                com.Parameters.AddWithValue("@area", cmbarea.Text)
-                com.Parameters.AddWithValue("@series", txtseries.Text)
-                com.ExecuteNonQuery()
-                MsgBox("Record Saved", , "Insert Record")
-            Else
-                MsgBox("Series Already Exist.")
+
+
             End If
-            dr.Close()
 
-
-        End If
-
-        ClearText()
-        EnableText(False)
-        EnableButton(True)
-        ShowGrid()
+            ClearText()
+            EnableText(False)
+            EnableButton(True)
+            ShowGrid()
+        Catch ex As Exception
+            ' A failed save, such as a series too long for its column, is shown and the entry is
+            ' kept for correcting.
+            MsgBox(ex.ToString)
+        End Try
 
 
     End Sub

@@ -35,27 +35,33 @@ Public Class GroupTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Clicks a grid on its current row, which the window then loads into its fields.
+    ''' </summary>
+    Private Shared Sub Click(ByVal grid As DataGrid)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
+    End Sub
+
     <Fact>
     Public Sub GroupMasterAddsMarksAndDeletesAGroup()
         Sql("truncate table groupmaster", "truncate table contacts", "insert into contacts values ('9000000001','Trade')")
         Dim added(), marked() As String
         Run(Sub()
                 Dim form As New frmGroup
-                Dim clickGrid = Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.dggroup, {EventArgs.Empty})
                 form.Show()
                 form.cmdadd.PerformClick()
                 form.txtgroup.Text = "Trade"
                 form.rdoused.Checked = True
                 form.cmdsave.PerformClick()
                 added = Rows("select concat(groupname,' ',grouptype) from groupmaster")
-                clickGrid()
+                Click(form.dggroup)
                 form.cmdedit.PerformClick()
                 form.rdounused.Checked = True
                 form.cmdsave.PerformClick()
                 marked = Rows("select concat(groupname,' ',grouptype) from groupmaster")
                 form.txtgroup.Text = "Trade"
                 form.cmddelete.PerformClick()
-                clickGrid()
+                Click(form.dggroup)
                 form.Close()
             End Sub)
         Assert.Equal({"Trade Used"}, added)
@@ -238,18 +244,21 @@ Public Class GroupTests
         Run(Sub()
                 Dim form As New frmMobileSeries
                 form.Show()
-                For Each series In {"9876, 9812", "9812", "9123"}
+                Click(form.dgarea)
+                For Each series In {"9876, 9812", "9812", "9123", "98765"}
                     form.cmdadd.PerformClick()
                     form.cmbarea.Text = Delhi
                     form.txtseries.Text = series
                     form.cmdsave.PerformClick()
                 Next
-                form.cmbarea.Text = Delhi
-                form.txtseries.Text = "9876"
+                form.cmdcancel.PerformClick()
+                Click(form.dgarea)
                 form.cmddelete.PerformClick()
                 form.Close()
             End Sub)
-        Assert.Equal({Delhi & " 9123", Delhi & " 9812"}, Rows("select concat(ServiceArea,' ',Series) from ServiceSeries order by Series"))
-        Assert.Equal({"Record Saved", "Series Already Exist.", "Record Saved", "Record Deleted"}, Messages)
+        Assert.Equal({Delhi & " 9812", Delhi & " 9876"}, Rows("select concat(ServiceArea,' ',Series) from ServiceSeries order by Series"))
+        Assert.Equal({"Record Saved", "Series Already Exist.", "Record Saved"}, Messages.Take(3))
+        Assert.Contains("Data too long", Messages(3))
+        Assert.Equal("Record Deleted", Messages(4))
     End Sub
 End Class
