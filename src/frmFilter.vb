@@ -399,35 +399,41 @@ Public Class frmFilter
             row = 2
             irow = 2
             erow = 2
-            Do While fs.EndOfStream = False
-                str = fs.ReadLine
-                Dim temp1(50) As String
-                temp1 = str.Split(",")
-                mobno = temp1(Asc(cmbto.Text) - 65)
-                Dim test As Double
-                test = Val(mobno)
-                If test.ToString.Length = 10 Then
-                    sinno = 65
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
-                    com.Parameters.AddWithValue("@mobileno", mobno)
-                    dr = com.ExecuteReader
-                    If dr.Read = False Then
-                        For i = 0 To col
-                            xlsheet1.Range(Chr(sinno) & row).Value = temp1(i)
-                            sinno = sinno + 1
-                        Next
-                        row = row + 1
+            ' The outputs are saved after this Try even when a line fails, so rows already written
+            ' are kept.
+            Try
+                Do While fs.EndOfStream = False
+                    str = fs.ReadLine
+                    Dim temp1(50) As String
+                    temp1 = str.Split(",")
+                    mobno = temp1(Asc(cmbto.Text) - 65)
+                    Dim test As Double
+                    test = Val(mobno)
+                    If test.ToString.Length = 10 Then
+                        sinno = 65
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno", con)
+                        com.Parameters.AddWithValue("@mobileno", mobno)
+                        dr = com.ExecuteReader
+                        If dr.Read = False Then
+                            For i = 0 To col
+                                xlsheet1.Range(Chr(sinno) & row).Value = temp1(i)
+                                sinno = sinno + 1
+                            Next
+                            row = row + 1
+                        Else
+                            xlsheet3.Range("A" & irow).Value = str
+                            irow = irow + 1
+                        End If
+                        dr.Close()
                     Else
-                        xlsheet3.Range("A" & irow).Value = str
-                        irow = irow + 1
+                        xlsheet4.Range("A" & erow).Value = str
+                        erow = erow + 1
                     End If
-                    dr.Close()
-                Else
-                    xlsheet4.Range("A" & erow).Value = str
-                    erow = erow + 1
-                End If
-                rowno = rowno + 1
-            Loop
+                    rowno = rowno + 1
+                Loop
+            Catch ex As Exception
+                MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
+            End Try
             xlbook1.Save()
             xlbook1.Close()
             xlapp1.Quit()

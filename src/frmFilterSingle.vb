@@ -223,39 +223,45 @@ Public Class frmFilterSingle
             rowcount3 = 2
             rowcount = 2
 
-            While oSheets.Range("A" & rowcount).Value() <> Nothing
+            ' The outputs are saved after this Try even when a number fails, so rows already written
+            ' are kept.
+            Try
+                While oSheets.Range("A" & rowcount).Value() <> Nothing
 
-                Application.DoEvents()
-                str = oSheets.Range("A" & rowcount).Value()
-                Chk = Val(str)
-                If Chk.ToString.Length = 10 Then
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    com.CommandTimeout = 14400
-                    dr = com.ExecuteReader
-                    If dr.Read() = False Then
+                    Application.DoEvents()
+                    str = oSheets.Range("A" & rowcount).Value()
+                    Chk = Val(str)
+                    If Chk.ToString.Length = 10 Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        com.CommandTimeout = 14400
+                        dr = com.ExecuteReader
+                        If dr.Read() = False Then
 
 
-                        oSheets1.Range("A" & rowcount1).Value = str
-                        rowcount1 += 1
+                            oSheets1.Range("A" & rowcount1).Value = str
+                            rowcount1 += 1
+
+
+                        Else
+
+                            oSheets2.Range("A" & rowcount2).Value = str
+                            rowcount2 += 1
+                        End If
+
+                        dr.Close()
 
 
                     Else
 
-                        oSheets2.Range("A" & rowcount2).Value = str
-                        rowcount2 += 1
+                        oSheets3.Range("A" & rowcount3).Value = str
+                        rowcount3 += 1
                     End If
-
-                    dr.Close()
-
-
-                Else
-
-                    oSheets3.Range("A" & rowcount3).Value = str
-                    rowcount3 += 1
-                End If
-                rowcount += 1
-            End While
+                    rowcount += 1
+                End While
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+            End Try
 
             ' Each output is saved and closed before its Excel instance quits.
             oBooks1.Save()

@@ -221,42 +221,48 @@ Public Class frmFilterSingleWithInfo
             ' Only the B and C headers are written here.
             xlsheet1.Range("B1").Value = "Operator Code"
             xlsheet1.Range("C1").Value = "Service Area Code"
-            Do Until xlsheet.Range("A" & row).Value = Nothing
-                Windows.Forms.Application.DoEvents()
-                str = xlsheet.Range("A" & row).Value
-                If Val(str).ToString.Length = 10 Then
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    dr = com.ExecuteReader
-                    If dr.Read = False Then
-                        dr.Close()
-                        xlsheet1.Range("A" & row1).Value = str
-                        com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
-                        com1.Parameters.AddWithValue("@mobileno", str)
-                        dr1 = com1.ExecuteReader
-                        If dr1.Read Then
-                            If dr1.Item(1).ToString <> "" Then
-                                ' An empty value leaves the cell blank instead of writing an empty
-                                ' string.
-                                xlsheet1.Range("B" & row1).Value = dr1.Item(1)
+            ' The outputs are saved after this Try even when a number fails, so rows already written
+            ' are kept.
+            Try
+                Do Until xlsheet.Range("A" & row).Value = Nothing
+                    Windows.Forms.Application.DoEvents()
+                    str = xlsheet.Range("A" & row).Value
+                    If Val(str).ToString.Length = 10 Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        dr = com.ExecuteReader
+                        If dr.Read = False Then
+                            dr.Close()
+                            xlsheet1.Range("A" & row1).Value = str
+                            com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
+                            com1.Parameters.AddWithValue("@mobileno", str)
+                            dr1 = com1.ExecuteReader
+                            If dr1.Read Then
+                                If dr1.Item(1).ToString <> "" Then
+                                    ' An empty value leaves the cell blank instead of writing an
+                                    ' empty string.
+                                    xlsheet1.Range("B" & row1).Value = dr1.Item(1)
+                                End If
+                                If dr1.Item(2).ToString <> "" Then
+                                    xlsheet1.Range("C" & row1).Value = dr1.Item(2)
+                                End If
                             End If
-                            If dr1.Item(2).ToString <> "" Then
-                                xlsheet1.Range("C" & row1).Value = dr1.Item(2)
-                            End If
+                            dr1.Close()
+                            row1 += 1
+                        Else
+                            xlsheet2.Range("A" & row3).Value = str
+                            row3 += 1
                         End If
-                        dr1.Close()
-                        row1 += 1
+                        dr.Close()
                     Else
-                        xlsheet2.Range("A" & row3).Value = str
-                        row3 += 1
+                        xlsheet3.Range("A" & row4).Value = str
+                        row4 += 1
                     End If
-                    dr.Close()
-                Else
-                    xlsheet3.Range("A" & row4).Value = str
-                    row4 += 1
-                End If
-                row += 1
-            Loop
+                    row += 1
+                Loop
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
+            End Try
             ' Each output is saved, then its workbook and Excel instance are closed, so that no
             ' Excel process stays open.
             xlwork1.Save()
@@ -389,41 +395,47 @@ Public Class frmFilterSingleWithInfo
             Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2
             xlsheet1.Range("B1").Value = "Operator Code"
             xlsheet1.Range("C1").Value = "Service Area Code"
-            Do Until reader.EndOfStream
-                Windows.Forms.Application.DoEvents()
-                str = reader.ReadLine
-                If Val(str).ToString.Length = 10 Then
-                    com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
-                    com.Parameters.AddWithValue("@mobileno", str)
-                    dr = com.ExecuteReader
-                    If dr.Read = False Then
-                        dr.Close()
-                        ' In this method row2 is the next row of the allowed sheet.
-                        xlsheet1.Range("A" & row2).Value = str
-                        com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
-                        com1.Parameters.AddWithValue("@mobileno", str)
-                        dr1 = com1.ExecuteReader
-                        If dr1.Read Then
-                            If dr1.Item(1).ToString <> "" Then
-                                xlsheet1.Range("B" & row2).Value = dr1.Item(1)
+            ' The outputs are saved after this Try even when a line fails, so rows already written
+            ' are kept.
+            Try
+                Do Until reader.EndOfStream
+                    Windows.Forms.Application.DoEvents()
+                    str = reader.ReadLine
+                    If Val(str).ToString.Length = 10 Then
+                        com = New MySqlCommand("select * from blocknumbers where mobileno=@mobileno ", con)
+                        com.Parameters.AddWithValue("@mobileno", str)
+                        dr = com.ExecuteReader
+                        If dr.Read = False Then
+                            dr.Close()
+                            ' In this method row2 is the next row of the allowed sheet.
+                            xlsheet1.Range("A" & row2).Value = str
+                            com1 = New MySqlCommand("select * from seriesinfo where substring(@mobileno,1,4) = SeriesNo", con)
+                            com1.Parameters.AddWithValue("@mobileno", str)
+                            dr1 = com1.ExecuteReader
+                            If dr1.Read Then
+                                If dr1.Item(1).ToString <> "" Then
+                                    xlsheet1.Range("B" & row2).Value = dr1.Item(1)
+                                End If
+                                If dr1.Item(2).ToString <> "" Then
+                                    xlsheet1.Range("C" & row2).Value = dr1.Item(2)
+                                End If
                             End If
-                            If dr1.Item(2).ToString <> "" Then
-                                xlsheet1.Range("C" & row2).Value = dr1.Item(2)
-                            End If
+                            dr1.Close()
+                            row2 += 1
+                        Else
+                            xlsheet2.Range("A" & row3).Value = str
+                            row3 += 1
                         End If
-                        dr1.Close()
-                        row2 += 1
+                        dr.Close()
                     Else
-                        xlsheet2.Range("A" & row3).Value = str
-                        row3 += 1
+                        xlsheet3.Range("A" & row4).Value = str
+                        row4 += 1
                     End If
-                    dr.Close()
-                Else
-                    xlsheet3.Range("A" & row4).Value = str
-                    row4 += 1
-                End If
-                row1 += 1
-            Loop
+                    row1 += 1
+                Loop
+            Catch ex As Exception
+                MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
+            End Try
             xlwork1.Save()
             xlwork1.Close()
             xlapp1.Quit()

@@ -88,6 +88,13 @@ Public Class FilterTests
         Assert.Equal({"Name,Mobile,City", "Ram,9123456789,Delhi"}, ReadSheet(Path.Combine(folder, "out.xls")))
         Assert.Equal({"Mobile No", "Sam,9876543210,Pune"}, ReadSheet(Path.Combine(folder, "Block_out.xls")))
         Assert.Equal({"Mobile No", "Tom,12345,Agra"}, ReadSheet(Path.Combine(folder, "Error_out.xls")))
+        File.WriteAllLines(Path.Combine(folder, "short.csv"), {"Name,Mobile,City", "Ram,9123456789,Delhi", "Bob"})
+        Dim text As New frmFilter
+        text.cmbto.Text = "B"
+        Filter(text, text.cmdbrowse, text.cmdsave, text.cmdstart, Path.Combine(folder, "short.csv"), Path.Combine(folder, "short.xls"))
+        Assert.True(text.cmdstart.Enabled)
+        Assert.Equal({"Name,Mobile,City", "Ram,9123456789,Delhi"}, ReadSheet(Path.Combine(folder, "short.xls")))
+        Assert.StartsWith("Index was outside the bounds of the array.", Messages.First())
     End Sub
 
     <Fact>
