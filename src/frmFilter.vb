@@ -376,32 +376,33 @@ Public Class frmFilter
                 path = AppPath & "\DummyFile.xls"
             End If
             fin = New System.IO.FileInfo(path)
-            fin.CopyTo(txtsavefile.Text, True)
-            fin.CopyTo(blockfile, True)
-            fin.CopyTo(errorfile, True)
-            ' For text input, xlapp1 holds the allowed-output workbook, not a source.
-            xlbook1 = xlapp1.Workbooks.Open(txtsavefile.Text)
-            xlsheet1 = xlbook1.ActiveSheet
-            xlbook3 = xlapp3.Workbooks.Open(blockfile)
-            xlsheet3 = xlbook3.ActiveSheet
-            xlbook4 = xlapp4.Workbooks.Open(errorfile)
-            xlsheet4 = xlbook4.ActiveSheet
-            Dim i, j As Integer
-            Dim sinno As Integer
-            j = 65
-            For i = 0 To col
-                ' The header line is copied as row 1 of the allowed output.
-                xlsheet1.Range(Chr(j) & 1).Value = temp(i)
-                j = j + 1
-            Next
-            Dim row, rowno As Integer
-            rowno = 2
-            row = 2
-            irow = 2
-            erow = 2
-            ' The outputs are saved after this Try even when a line fails, so rows already written
-            ' are kept.
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a line fails, so rows
+            ' already written are kept.
             Try
+                fin.CopyTo(txtsavefile.Text, True)
+                fin.CopyTo(blockfile, True)
+                fin.CopyTo(errorfile, True)
+                ' For text input, xlapp1 holds the allowed-output workbook, not a source.
+                xlbook1 = xlapp1.Workbooks.Open(txtsavefile.Text)
+                xlsheet1 = xlbook1.ActiveSheet
+                xlbook3 = xlapp3.Workbooks.Open(blockfile)
+                xlsheet3 = xlbook3.ActiveSheet
+                xlbook4 = xlapp4.Workbooks.Open(errorfile)
+                xlsheet4 = xlbook4.ActiveSheet
+                Dim i, j As Integer
+                Dim sinno As Integer
+                j = 65
+                For i = 0 To col
+                    ' The header line is copied as row 1 of the allowed output.
+                    xlsheet1.Range(Chr(j) & 1).Value = temp(i)
+                    j = j + 1
+                Next
+                Dim row, rowno As Integer
+                rowno = 2
+                row = 2
+                irow = 2
+                erow = 2
                 Do While fs.EndOfStream = False
                     str = fs.ReadLine
                     Dim temp1(50) As String
@@ -434,24 +435,26 @@ Public Class frmFilter
             Catch ex As Exception
                 MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
             End Try
-            xlbook1.Save()
-            xlbook1.Close()
-            xlapp1.Quit()
-            xlsheet1 = Nothing
-            xlbook1 = Nothing
-            xlapp1 = Nothing
-            xlbook3.Save()
-            xlbook3.Close()
-            xlapp3.Quit()
-            xlsheet3 = Nothing
-            xlbook3 = Nothing
-            xlapp3 = Nothing
-            xlbook4.Save()
-            xlbook4.Close()
-            xlapp4.Quit()
-            xlsheet4 = Nothing
-            xlbook4 = Nothing
-            xlapp4 = Nothing
+            If xlbook4 IsNot Nothing Then
+                xlbook1.Save()
+                xlbook1.Close()
+                xlapp1.Quit()
+                xlsheet1 = Nothing
+                xlbook1 = Nothing
+                xlapp1 = Nothing
+                xlbook3.Save()
+                xlbook3.Close()
+                xlapp3.Quit()
+                xlsheet3 = Nothing
+                xlbook3 = Nothing
+                xlapp3 = Nothing
+                xlbook4.Save()
+                xlbook4.Close()
+                xlapp4.Quit()
+                xlsheet4 = Nothing
+                xlbook4 = Nothing
+                xlapp4 = Nothing
+            End If
         End If
         fs.Close()
         EnableButton()

@@ -598,40 +598,43 @@ Public Class frmFilterMulti2Columns
             ' Each output starts as a copy of the matching DummyFile template and overwrites any
             ' existing file. The template must exist in AppPath.
             fis = New System.IO.FileInfo(dummyfilename)
-            fis.CopyTo(txtsavefile.Text, True)
-            fis.CopyTo(blockfile, True)
-            fis.CopyTo(allfile, True)
-
-            ' Here xlactivesheet is the clean output sheet, not the source sheet as in ReadExcel.
-            xlapp = New Microsoft.Office.Interop.Excel.Application
-            xlbook = xlapp.Workbooks.Open(txtsavefile.Text)
-            xlactivesheet = xlbook.ActiveSheet
-            xlapp1 = New Microsoft.Office.Interop.Excel.Application
-            xlblockbook = xlapp1.Workbooks.Open(blockfile)
-            xlblocksheet = xlblockbook.ActiveSheet
-            xlapp2 = New Microsoft.Office.Interop.Excel.Application
-            xlallbook = xlapp2.Workbooks.Open(allfile)
-            xlallsheet = xlallbook.ActiveSheet
-            'Header
-            Dim col1 As Integer
-            col1 = 65
-            For index = 0 To row
-                xlactivesheet.Range(Chr(col1) & 1).Value = tarr(index)
-                xlblocksheet.Range(Chr(col1) & 1).Value = tarr(index)
-                xlallsheet.Range(Chr(col1) & 1).Value = tarr(index)
-                col1 = col1 + 1
-            Next
-
-            ' row4 is the next row of the clean sheet, row2 the next row of the All_ sheet, and
-            ' row3 the next row of the block sheet. Each advances only when its sheet gets a row.
-            Dim row1, row2, row3, row4 As Integer
-            row1 = 2
-            row2 = 2
-            row3 = 2
-            row4 = 2
-            ' The workbooks are saved after this Try even when a line fails, so rows already written
-            ' are kept.
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a line fails, so rows
+            ' already written are kept.
             Try
+                fis.CopyTo(txtsavefile.Text, True)
+                fis.CopyTo(blockfile, True)
+                fis.CopyTo(allfile, True)
+
+                ' Here xlactivesheet is the clean output sheet, not the source sheet as in
+                ' ReadExcel.
+                xlapp = New Microsoft.Office.Interop.Excel.Application
+                xlbook = xlapp.Workbooks.Open(txtsavefile.Text)
+                xlactivesheet = xlbook.ActiveSheet
+                xlapp1 = New Microsoft.Office.Interop.Excel.Application
+                xlblockbook = xlapp1.Workbooks.Open(blockfile)
+                xlblocksheet = xlblockbook.ActiveSheet
+                xlapp2 = New Microsoft.Office.Interop.Excel.Application
+                xlallbook = xlapp2.Workbooks.Open(allfile)
+                xlallsheet = xlallbook.ActiveSheet
+                'Header
+                Dim col1 As Integer
+                col1 = 65
+                For index = 0 To row
+                    xlactivesheet.Range(Chr(col1) & 1).Value = tarr(index)
+                    xlblocksheet.Range(Chr(col1) & 1).Value = tarr(index)
+                    xlallsheet.Range(Chr(col1) & 1).Value = tarr(index)
+                    col1 = col1 + 1
+                Next
+
+                ' row4 is the next row of the clean sheet, row2 the next row of the All_ sheet, and
+                ' row3 the next row of the block sheet. Each advances only when its sheet gets a
+                ' row.
+                Dim row1, row2, row3, row4 As Integer
+                row1 = 2
+                row2 = 2
+                row3 = 2
+                row4 = 2
                 Do While sr.EndOfStream <> True
                     str = sr.ReadLine
                     Dim buffer(50) As String
@@ -760,28 +763,29 @@ Public Class frmFilterMulti2Columns
             Catch ex As Exception
                 MsgBox(ex.Message + vbNewLine + ex.StackTrace, 0, "Error")
             End Try
+            If xlallbook IsNot Nothing Then
+                xlbook.Save()
+                xlbook.Close()
+                xlapp.Quit()
 
-            xlbook.Save()
-            xlbook.Close()
-            xlapp.Quit()
+                xlblockbook.Save()
+                xlblockbook.Close()
+                xlapp1.Quit()
 
-            xlblockbook.Save()
-            xlblockbook.Close()
-            xlapp1.Quit()
+                xlallbook.Save()
+                xlallbook.Close()
+                xlapp2.Quit()
+                xlactivesheet = Nothing
+                xlbook = Nothing
+                xlapp = Nothing
 
-            xlallbook.Save()
-            xlallbook.Close()
-            xlapp2.Quit()
-            xlactivesheet = Nothing
-            xlbook = Nothing
-            xlapp = Nothing
-
-            xlblocksheet = Nothing
-            xlblockbook = Nothing
-            xlapp1 = Nothing
-            xlallsheet = Nothing
-            xlallbook = Nothing
-            xlapp2 = Nothing
+                xlblocksheet = Nothing
+                xlblockbook = Nothing
+                xlapp1 = Nothing
+                xlallsheet = Nothing
+                xlallbook = Nothing
+                xlapp2 = Nothing
+            End If
         End If
 
         ' The reader is closed only on this path.

@@ -188,11 +188,6 @@ Public Class frmFilterSingle
             If ext = "xlsx" Then dummyfile = AppPath & "\DummyFile.xlsx" Else dummyfile = AppPath & "\DummyFile.xls"
 
 
-            Dim fi As New IO.FileInfo(dummyfile)
-            fi.CopyTo(txtsavefile.Text, True)
-            fi.CopyTo(blockfile, True)
-            fi.CopyTo(errorfile, True)
-
             Dim oBooks1 As Microsoft.Office.Interop.Excel.Workbook
             Dim oSheets1 As Microsoft.Office.Interop.Excel.Worksheet
             Dim oBooks2 As Microsoft.Office.Interop.Excel.Workbook
@@ -207,25 +202,29 @@ Public Class frmFilterSingle
             Dim rowcount1, rowcount2, rowcount3 As Integer
             Dim rowcount As Integer = 2
 
-
-
-            oExcel1 = New Microsoft.Office.Interop.Excel.Application
-            oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
-            oSheets1 = oBooks1.ActiveSheet
-            oExcel2 = New Microsoft.Office.Interop.Excel.Application
-            oBooks2 = oExcel2.Workbooks.Open(blockfile)
-            oSheets2 = oBooks2.ActiveSheet
-            oExcel3 = New Microsoft.Office.Interop.Excel.Application
-            oBooks3 = oExcel3.Workbooks.Open(errorfile)
-            oSheets3 = oBooks3.ActiveSheet
-            rowcount1 = 2
-            rowcount2 = 2
-            rowcount3 = 2
-            rowcount = 2
-
-            ' The outputs are saved after this Try even when a number fails, so rows already written
-            ' are kept.
+            Dim fi As New IO.FileInfo(dummyfile)
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a number fails, so
+            ' rows already written are kept.
             Try
+                fi.CopyTo(txtsavefile.Text, True)
+                fi.CopyTo(blockfile, True)
+                fi.CopyTo(errorfile, True)
+
+                oExcel1 = New Microsoft.Office.Interop.Excel.Application
+                oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
+                oSheets1 = oBooks1.ActiveSheet
+                oExcel2 = New Microsoft.Office.Interop.Excel.Application
+                oBooks2 = oExcel2.Workbooks.Open(blockfile)
+                oSheets2 = oBooks2.ActiveSheet
+                oExcel3 = New Microsoft.Office.Interop.Excel.Application
+                oBooks3 = oExcel3.Workbooks.Open(errorfile)
+                oSheets3 = oBooks3.ActiveSheet
+                rowcount1 = 2
+                rowcount2 = 2
+                rowcount3 = 2
+                rowcount = 2
+
                 While oSheets.Range("A" & rowcount).Value() <> Nothing
 
                     Application.DoEvents()
@@ -262,35 +261,35 @@ Public Class frmFilterSingle
             Catch ex As Exception
                 MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
             End Try
-
-            ' Each output is saved and closed before its Excel instance quits.
-            oBooks1.Save()
-            oBooks1.Close()
-
-
-            oExcel1.Quit()
-            oSheets1 = Nothing
-            oBooks1 = Nothing
-            oExcel1 = Nothing
-
-            oBooks2.Save()
-            oBooks2.Close()
+            If oBooks3 IsNot Nothing Then
+                ' Each output is saved and closed before its Excel instance quits.
+                oBooks1.Save()
+                oBooks1.Close()
 
 
-            oExcel2.Quit()
-            oSheets2 = Nothing
-            oBooks2 = Nothing
-            oExcel2 = Nothing
+                oExcel1.Quit()
+                oSheets1 = Nothing
+                oBooks1 = Nothing
+                oExcel1 = Nothing
 
-            oBooks3.Save()
-            oBooks3.Close()
+                oBooks2.Save()
+                oBooks2.Close()
 
 
-            oExcel3.Quit()
-            oSheets3 = Nothing
-            oBooks3 = Nothing
-            oExcel3 = Nothing
+                oExcel2.Quit()
+                oSheets2 = Nothing
+                oBooks2 = Nothing
+                oExcel2 = Nothing
 
+                oBooks3.Save()
+                oBooks3.Close()
+
+
+                oExcel3.Quit()
+                oSheets3 = Nothing
+                oBooks3 = Nothing
+                oExcel3 = Nothing
+            End If
         End If
 
         oBooks.Close()
@@ -384,28 +383,29 @@ Public Class frmFilterSingle
 
 
             Dim fi As New IO.FileInfo(dummyfile)
-            fi.CopyTo(txtsavefile.Text, True)
-            fi.CopyTo(blockfile, True)
-            fi.CopyTo(errorfile, True)
-
-            oExcel1 = New Microsoft.Office.Interop.Excel.Application
-            oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
-            oSheets1 = oBooks1.ActiveSheet
-            oExcel2 = New Microsoft.Office.Interop.Excel.Application
-            oBooks2 = oExcel2.Workbooks.Open(blockfile)
-            oSheets2 = oBooks2.ActiveSheet
-            oExcel3 = New Microsoft.Office.Interop.Excel.Application
-            oBooks3 = oExcel3.Workbooks.Open(errorfile)
-            oSheets3 = oBooks3.ActiveSheet
-
-            rowcount1 = 2
-            rowcount2 = 2
-            rowcount3 = 2
-            rowcount = 2
-
-            ' The outputs are saved after this Try even when a line fails, so rows already written
-            ' are kept.
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a line fails, so rows
+            ' already written are kept.
             Try
+                fi.CopyTo(txtsavefile.Text, True)
+                fi.CopyTo(blockfile, True)
+                fi.CopyTo(errorfile, True)
+
+                oExcel1 = New Microsoft.Office.Interop.Excel.Application
+                oBooks1 = oExcel1.Workbooks.Open(txtsavefile.Text)
+                oSheets1 = oBooks1.ActiveSheet
+                oExcel2 = New Microsoft.Office.Interop.Excel.Application
+                oBooks2 = oExcel2.Workbooks.Open(blockfile)
+                oSheets2 = oBooks2.ActiveSheet
+                oExcel3 = New Microsoft.Office.Interop.Excel.Application
+                oBooks3 = oExcel3.Workbooks.Open(errorfile)
+                oSheets3 = oBooks3.ActiveSheet
+
+                rowcount1 = 2
+                rowcount2 = 2
+                rowcount3 = 2
+                rowcount = 2
+
                 Dim Chk As Double
                 While sr.EndOfStream = False
 
@@ -446,34 +446,34 @@ Public Class frmFilterSingle
             Catch ex As Exception
                 MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
             End Try
-
-            oBooks1.Save()
-            oBooks1.Close()
-
-
-            oExcel1.Quit()
-            oSheets1 = Nothing
-            oBooks1 = Nothing
-            oExcel1 = Nothing
-
-            oBooks2.Save()
-            oBooks2.Close()
+            If oBooks3 IsNot Nothing Then
+                oBooks1.Save()
+                oBooks1.Close()
 
 
-            oExcel2.Quit()
-            oSheets2 = Nothing
-            oBooks2 = Nothing
-            oExcel2 = Nothing
+                oExcel1.Quit()
+                oSheets1 = Nothing
+                oBooks1 = Nothing
+                oExcel1 = Nothing
 
-            oBooks3.Save()
-            oBooks3.Close()
+                oBooks2.Save()
+                oBooks2.Close()
 
 
-            oExcel3.Quit()
-            oSheets3 = Nothing
-            oBooks3 = Nothing
-            oExcel3 = Nothing
+                oExcel2.Quit()
+                oSheets2 = Nothing
+                oBooks2 = Nothing
+                oExcel2 = Nothing
 
+                oBooks3.Save()
+                oBooks3.Close()
+
+
+                oExcel3.Quit()
+                oSheets3 = Nothing
+                oBooks3 = Nothing
+                oExcel3 = Nothing
+            End If
         End If
         sr.Close()
 

@@ -200,30 +200,31 @@ Public Class frmFilterSingleWithInfo
             ' Excel outputs start as copies of a template in AppPath with the same extension as
             ' the output. Any existing files with these names are overwritten.
             xlfile = New FileInfo(str1)
-            xlfile.CopyTo(txtsavefile.Text, True)
-            xlfile.CopyTo(blockfile, True)
-            xlfile.CopyTo(errorfile, True)
-
-            xlapp1 = New excel.Application
-            xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
-            xlsheet1 = xlwork1.ActiveSheet
-
-            xlapp2 = New excel.Application
-            xlwork2 = xlapp2.Workbooks.Open(blockfile)
-            xlsheet2 = xlwork2.ActiveSheet
-
-            xlapp3 = New excel.Application
-            xlwork3 = xlapp3.Workbooks.Open(errorfile)
-            xlsheet3 = xlwork3.ActiveSheet
-            ' Each output sheet has its own next-row counter. Data starts at row 2, below the
-            ' header row.
-            Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2
-            ' Only the B and C headers are written here.
-            xlsheet1.Range("B1").Value = "Operator Code"
-            xlsheet1.Range("C1").Value = "Service Area Code"
-            ' The outputs are saved after this Try even when a number fails, so rows already written
-            ' are kept.
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a number fails, so
+            ' rows already written are kept.
             Try
+                xlfile.CopyTo(txtsavefile.Text, True)
+                xlfile.CopyTo(blockfile, True)
+                xlfile.CopyTo(errorfile, True)
+
+                xlapp1 = New excel.Application
+                xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
+                xlsheet1 = xlwork1.ActiveSheet
+
+                xlapp2 = New excel.Application
+                xlwork2 = xlapp2.Workbooks.Open(blockfile)
+                xlsheet2 = xlwork2.ActiveSheet
+
+                xlapp3 = New excel.Application
+                xlwork3 = xlapp3.Workbooks.Open(errorfile)
+                xlsheet3 = xlwork3.ActiveSheet
+                ' Each output sheet has its own next-row counter. Data starts at row 2, below the
+                ' header row.
+                Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2
+                ' Only the B and C headers are written here.
+                xlsheet1.Range("B1").Value = "Operator Code"
+                xlsheet1.Range("C1").Value = "Service Area Code"
                 Do Until xlsheet.Range("A" & row).Value = Nothing
                     Windows.Forms.Application.DoEvents()
                     str = xlsheet.Range("A" & row).Value
@@ -263,26 +264,28 @@ Public Class frmFilterSingleWithInfo
             Catch ex As Exception
                 MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
             End Try
-            ' Each output is saved, then its workbook and Excel instance are closed, so that no
-            ' Excel process stays open.
-            xlwork1.Save()
-            xlwork1.Close()
-            xlapp1.Quit()
-            xlsheet1 = Nothing
-            xlwork1 = Nothing
-            xlapp1 = Nothing
-            xlwork2.Save()
-            xlwork2.Close()
-            xlapp2.Quit()
-            xlsheet2 = Nothing
-            xlwork2 = Nothing
-            xlapp2 = Nothing
-            xlwork3.Save()
-            xlwork3.Close()
-            xlapp3.Quit()
-            xlsheet3 = Nothing
-            xlwork3 = Nothing
-            xlapp3 = Nothing
+            If xlwork3 IsNot Nothing Then
+                ' Each output is saved, then its workbook and Excel instance are closed, so that no
+                ' Excel process stays open.
+                xlwork1.Save()
+                xlwork1.Close()
+                xlapp1.Quit()
+                xlsheet1 = Nothing
+                xlwork1 = Nothing
+                xlapp1 = Nothing
+                xlwork2.Save()
+                xlwork2.Close()
+                xlapp2.Quit()
+                xlsheet2 = Nothing
+                xlwork2 = Nothing
+                xlapp2 = Nothing
+                xlwork3.Save()
+                xlwork3.Close()
+                xlapp3.Quit()
+                xlsheet3 = Nothing
+                xlwork3 = Nothing
+                xlapp3 = Nothing
+            End If
         End If
         ' The source workbook is closed only after all outputs are done, because the loop reads
         ' from it.
@@ -377,27 +380,28 @@ Public Class frmFilterSingleWithInfo
                 str1 = AppPath & "\DummyFile.xls"
             End If
             xlfile = New FileInfo(str1)
-            xlfile.CopyTo(txtsavefile.Text, True)
-            xlfile.CopyTo(blockfile, True)
-            xlfile.CopyTo(errorfile, True)
-
-            xlapp1 = New excel.Application
-            xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
-            xlsheet1 = xlwork1.ActiveSheet
-
-            xlapp2 = New excel.Application
-            xlwork2 = xlapp2.Workbooks.Open(blockfile)
-            xlsheet2 = xlwork2.ActiveSheet
-
-            xlapp3 = New excel.Application
-            xlwork3 = xlapp3.Workbooks.Open(errorfile)
-            xlsheet3 = xlwork3.ActiveSheet
-            Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2
-            xlsheet1.Range("B1").Value = "Operator Code"
-            xlsheet1.Range("C1").Value = "Service Area Code"
-            ' The outputs are saved after this Try even when a line fails, so rows already written
-            ' are kept.
+            ' If the template cannot be copied over an output, the error is shown and no output is
+            ' opened or saved. The outputs are saved after this Try even when a line fails, so rows
+            ' already written are kept.
             Try
+                xlfile.CopyTo(txtsavefile.Text, True)
+                xlfile.CopyTo(blockfile, True)
+                xlfile.CopyTo(errorfile, True)
+
+                xlapp1 = New excel.Application
+                xlwork1 = xlapp1.Workbooks.Open(txtsavefile.Text)
+                xlsheet1 = xlwork1.ActiveSheet
+
+                xlapp2 = New excel.Application
+                xlwork2 = xlapp2.Workbooks.Open(blockfile)
+                xlsheet2 = xlwork2.ActiveSheet
+
+                xlapp3 = New excel.Application
+                xlwork3 = xlapp3.Workbooks.Open(errorfile)
+                xlsheet3 = xlwork3.ActiveSheet
+                Dim row1 As Integer = 2, row2 As Integer = 2, row3 As Integer = 2, row4 As Integer = 2
+                xlsheet1.Range("B1").Value = "Operator Code"
+                xlsheet1.Range("C1").Value = "Service Area Code"
                 Do Until reader.EndOfStream
                     Windows.Forms.Application.DoEvents()
                     str = reader.ReadLine
@@ -436,24 +440,26 @@ Public Class frmFilterSingleWithInfo
             Catch ex As Exception
                 MsgBox(ex.Message & vbCrLf & ex.StackTrace, vbOKOnly, "Error")
             End Try
-            xlwork1.Save()
-            xlwork1.Close()
-            xlapp1.Quit()
-            xlsheet1 = Nothing
-            xlwork1 = Nothing
-            xlapp1 = Nothing
-            xlwork2.Save()
-            xlwork2.Close()
-            xlapp2.Quit()
-            xlsheet2 = Nothing
-            xlwork2 = Nothing
-            xlapp2 = Nothing
-            xlwork3.Save()
-            xlwork3.Close()
-            xlapp3.Quit()
-            xlsheet3 = Nothing
-            xlwork3 = Nothing
-            xlapp3 = Nothing
+            If xlwork3 IsNot Nothing Then
+                xlwork1.Save()
+                xlwork1.Close()
+                xlapp1.Quit()
+                xlsheet1 = Nothing
+                xlwork1 = Nothing
+                xlapp1 = Nothing
+                xlwork2.Save()
+                xlwork2.Close()
+                xlapp2.Quit()
+                xlsheet2 = Nothing
+                xlwork2 = Nothing
+                xlapp2 = Nothing
+                xlwork3.Save()
+                xlwork3.Close()
+                xlapp3.Quit()
+                xlsheet3 = Nothing
+                xlwork3 = Nothing
+                xlapp3 = Nothing
+            End If
         End If
         reader.Close()
         MsgBox("Filter Complete." & vbCrLf & "Filter File = " & txtsavefile.Text & vbCrLf & "BlockNo File = " & blockfile & vbCrLf & "ErrorNo File = " & errorfile, vbOKOnly, "Filter")
