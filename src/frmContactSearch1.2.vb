@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 Imports System.IO
-Imports Microsoft.office.interop
+Imports Microsoft.Office.Interop
 Partial Public Class frmContactSearch1
     Inherits System.Windows.Forms.Form
 

@@ -5,7 +5,7 @@ Public Class frmFilterwithCat
     Dim subquery As String
 #Region "OTHER"
     Dim str As String
-    Private sub cmdbrowse_Click(sender As System.Object, e As System.EventArgs) Handles cmdbrowse.Click
+    Private Sub cmdbrowse_Click(sender As System.Object, e As System.EventArgs) Handles cmdbrowse.Click
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         OpenFileDialog1.Filter = "CSV & Text (*.csv*;*.txt)|*.csv*;*.txt"
         OpenFileDialog1.FileName = ""

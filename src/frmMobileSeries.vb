@@ -1,4 +1,3 @@
-Imports MainModule
 Public Class frmMobileSeries
     Dim flag As Boolean
     Dim pos As Integer
