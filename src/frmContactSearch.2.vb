@@ -193,8 +193,8 @@ Partial Public Class frmContactSearch
         Else
             p = AppPath & "\DummyFile.xls"
         End If
-        Dim fil4 As New System.IO.FileInfo(p)
-        fil4.CopyTo(str, True)
+        Dim fl As New System.IO.FileInfo(p)
+        fl.CopyTo(str, True)
         oBooks = oExcel.Workbooks.Open(str)
         oSheets = oBooks.ActiveSheet
         If strsub <> "" Then

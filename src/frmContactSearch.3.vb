@@ -21,8 +21,8 @@ Partial Public Class frmContactSearch
         ' Overwrites any existing file at str with the template, then fills that copy, so earlier
         ' contents at that path are lost.
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             ' PrefixParams adds its parameters to this same command, so it must run after the
@@ -57,14 +57,14 @@ Partial Public Class frmContactSearch
         dr.Close()
         ' The workbook is saved before it is closed so the written rows persist. Quit then ends
         ' this Excel instance.
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
 
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
@@ -109,8 +109,8 @@ Partial Public Class frmContactSearch
         End If
         Dim fl As New FileInfo(dum)
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             com.CommandText = "select mobileno from contacts where groupname=@groupname and  substring(mobileno,1,4) in (" & PrefixParams(com) & ") and mobileno not in (select mobileno from blocknumbers) "
@@ -133,14 +133,14 @@ Partial Public Class frmContactSearch
         End While
 
         dr.Close()
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
 
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
@@ -180,8 +180,8 @@ Partial Public Class frmContactSearch
         End If
         Dim fl As New FileInfo(dum)
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             com.CommandText = "select mobileno from contacts where groupname=@groupname and  substring(mobileno,1,4) in (" & PrefixParams(com) & ") and mobileno in (select mobileno from blocknoinfo)"
@@ -204,14 +204,14 @@ Partial Public Class frmContactSearch
         End While
 
         dr.Close()
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
 
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
@@ -251,8 +251,8 @@ Partial Public Class frmContactSearch
         End If
         Dim fl As New FileInfo(dum)
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             com.CommandText = "select mobileno from contacts where groupname=@groupname and  substring(mobileno,1,4) in (" & PrefixParams(com) & ") and mobileno in (select mobileno from allowvoicecall) "
@@ -275,12 +275,12 @@ Partial Public Class frmContactSearch
         End While
 
         dr.Close()
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
@@ -323,8 +323,8 @@ Partial Public Class frmContactSearch
         End If
         Dim fl As New FileInfo(dum)
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             com.CommandText = "select mobileno from contacts where groupname=@groupname and  substring(mobileno,1,4) in (" & PrefixParams(com) & ") and (mobileno in (select mobileno from blocknumbers) or mobileno in (select mobileno from blocknoinfo) or mobileno in (select mobileno from allowvoicecall)) "
@@ -347,12 +347,12 @@ Partial Public Class frmContactSearch
         End While
 
         dr.Close()
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
@@ -393,8 +393,8 @@ Partial Public Class frmContactSearch
         End If
         Dim fl As New FileInfo(dum)
         fl.CopyTo(str, True)
-        Dim asd As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
-        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = asd.ActiveSheet
+        Dim book As Microsoft.Office.Interop.Excel.Workbook = app.Workbooks.Open(str)
+        Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = book.ActiveSheet
         If strsub <> "" Then
             com = New MySqlCommand(String.Empty, con)
             com.CommandText = "select mobileno from contacts where groupname=@groupname and  substring(mobileno,1,4) in (" & PrefixParams(com) & ") and (mobileno not in (select mobileno from blocknumbers) and mobileno not in (select mobileno from blocknoinfo) and mobileno not in (select mobileno from allowvoicecall)) "
@@ -417,12 +417,12 @@ Partial Public Class frmContactSearch
         End While
 
         dr.Close()
-        asd.Save()
-        asd.Close()
+        book.Save()
+        book.Close()
         app.Quit()
 
         worksheet = Nothing
-        asd = Nothing
+        book = Nothing
         app = Nothing
     End Sub
 
