@@ -324,11 +324,9 @@ Public Class frmFilter
         Dim xlsheet3 As Excel.Worksheet
         Dim xlsheet4 As Excel.Worksheet
         Dim fs As New StreamReader(txtfile.Text)
-        Dim strstr As String
         Dim col, irow, erow As Integer
         strrow = fs.ReadLine()
-        strstr = strrow
-        temp = strstr.Split(",")
+        temp = strrow.Split(",")
         ' col is the last header index. For example, "Name,Mobile,City" gives col = 2. A plain
         ' comma split is used, so commas inside quotes also split fields.
         col = UBound(temp, 1)
