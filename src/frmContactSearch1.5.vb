@@ -122,9 +122,9 @@ Partial Public Class frmContactSearch1
             com.CommandTimeout = 14400
 
             com.ExecuteNonQuery()
-            MsgBox("Export and Delete Completed Successfully", 0, "Export & Delete")
+            MsgBox("Export and Delete Completed Successfully", MsgBoxStyle.OkOnly, "Export & Delete")
         Else
-            MsgBox("Export Complete", 0, "Export")
+            MsgBox("Export Complete", MsgBoxStyle.OkOnly, "Export")
         End If
     End Sub
 #End Region
@@ -193,9 +193,9 @@ Partial Public Class frmContactSearch1
 
             com.CommandTimeout = 14400
             com.ExecuteNonQuery()
-            MsgBox("Export and Delete Completed Successfully", 0, "Export & Delete")
+            MsgBox("Export and Delete Completed Successfully", MsgBoxStyle.OkOnly, "Export & Delete")
         Else
-            MsgBox("Export Complete", 0, "Export")
+            MsgBox("Export Complete", MsgBoxStyle.OkOnly, "Export")
         End If
 
 
@@ -291,9 +291,9 @@ Partial Public Class frmContactSearch1
 
             com.CommandTimeout = 14400
             com.ExecuteNonQuery()
-            MsgBox("Export and Delete Completed Successfully", 0, "Export & Delete")
+            MsgBox("Export and Delete Completed Successfully", MsgBoxStyle.OkOnly, "Export & Delete")
         Else
-            MsgBox("Export Complete", 0, "Export")
+            MsgBox("Export Complete", MsgBoxStyle.OkOnly, "Export")
         End If
 
     End Sub
@@ -362,9 +362,9 @@ Partial Public Class frmContactSearch1
 
             com.CommandTimeout = 14400
             com.ExecuteNonQuery()
-            MsgBox("Export and Delete Completed Successfully", 0, "Export & Delete")
+            MsgBox("Export and Delete Completed Successfully", MsgBoxStyle.OkOnly, "Export & Delete")
         Else
-            MsgBox("Export Complete", 0, "Export")
+            MsgBox("Export Complete", MsgBoxStyle.OkOnly, "Export")
         End If
 
 

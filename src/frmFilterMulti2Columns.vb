@@ -34,10 +34,10 @@ Public Class frmFilterMulti2Columns
                 str.Substring(str.LastIndexOf(".") + 1).ToLower = "xlsx" Then
                     stype = "Excel"
                 Else
-                    MsgBox("Invalid File Type", 0, "Invalid Type")
+                    MsgBox("Invalid File Type", MsgBoxStyle.OkOnly, "Invalid Type")
                 End If
             Catch ex As Exception
-                MsgBox(ex.ToString + vbNewLine + ex.Message, 0, "Error")
+                MsgBox(ex.ToString + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Error")
             End Try
         End If
     End Sub
@@ -75,14 +75,14 @@ Public Class frmFilterMulti2Columns
                         ext = str.Substring(str.LastIndexOf(".") + 1).ToLower
                         dtype = "Excel"
                     Else
-                        MsgBox("Invalid File Type", 0, "FileType")
+                        MsgBox("Invalid File Type", MsgBoxStyle.OkOnly, "FileType")
                     End If
                 Catch ex As Exception
-                    MsgBox(ex.ToString + vbNewLine + ex.Message, 0, "Error")
+                    MsgBox(ex.ToString + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Error")
                 End Try
             End If
         Catch ex As Exception
-            MsgBox(ex.Message + vbNewLine + ex.StackTrace, 0, "Error")
+            MsgBox(ex.Message + vbNewLine + ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
         End Try
 
     End Sub
@@ -133,7 +133,7 @@ Public Class frmFilterMulti2Columns
                 xlactivesheet = xlbook.Worksheets("Sheet1")
             Catch ex As Exception
                 If ex.Message.Contains("Invalid index.") Then
-                    MsgBox("Sheet1 not found.", 0, "Sheet1")
+                    MsgBox("Sheet1 not found.", MsgBoxStyle.OkOnly, "Sheet1")
                     xlbook.Close()
                     xlapp.Quit()
                     Call EnableButton()
@@ -475,9 +475,9 @@ Public Class frmFilterMulti2Columns
             xlapp = Nothing
             ' EnableButton runs on every way out of this routine, including the catch below.
             Call EnableButton()
-            MsgBox("Filter Complete.", 0, "Filter")
+            MsgBox("Filter Complete.", MsgBoxStyle.OkOnly, "Filter")
         Catch ex As Exception
-            MsgBox(ex.ToString + vbNewLine + ex.Message, 0, "Error")
+            MsgBox(ex.ToString + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Error")
             Call EnableButton()
         End Try
     End Sub
@@ -585,7 +585,7 @@ Public Class frmFilterMulti2Columns
                     End If
                 Loop
             Catch ex As Exception
-                MsgBox(ex.Message + vbNewLine + ex.StackTrace, 0, "Error")
+                MsgBox(ex.Message + vbNewLine + ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
             End Try
             swt.Close()
             swt1.Close()
@@ -761,7 +761,7 @@ Public Class frmFilterMulti2Columns
                     End If
                 Loop
             Catch ex As Exception
-                MsgBox(ex.Message + vbNewLine + ex.StackTrace, 0, "Error")
+                MsgBox(ex.Message + vbNewLine + ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
             End Try
             If xlallbook IsNot Nothing Then
                 xlbook.Save()
@@ -791,7 +791,7 @@ Public Class frmFilterMulti2Columns
         ' The reader is closed only on this path.
         sr.Close()
         Call EnableButton()
-        MsgBox("Filter Complete.", 0, "Filter")
+        MsgBox("Filter Complete.", MsgBoxStyle.OkOnly, "Filter")
     End Sub
 
     Private Sub cmdclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdclose.Click
