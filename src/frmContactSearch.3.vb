@@ -47,7 +47,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -126,7 +126,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -197,7 +197,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -268,7 +268,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -340,7 +340,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -410,7 +410,7 @@ Partial Public Class frmContactSearch
             j = AscW("A")
             For i = 0 To 0
                 data = dr("mobileno")
-                worksheet.Range(Chr(j) & CStr(k)).Value = data
+                worksheet.Range(Chr(j) & k).Value = data
                 k = k + 1
                 j = j + 1
             Next
@@ -430,7 +430,7 @@ Partial Public Class frmContactSearch
         Dim parts() As String = strsub.Split(","c)
         Dim names(parts.Length - 1) As String
         For n As Integer = 0 To parts.Length - 1
-            names(n) = "@prefix" & CStr(n)
+            names(n) = "@prefix" & n
             cmd.Parameters.AddWithValue(names(n), parts(n).Trim().Trim("'"c).Trim())
         Next
         Return String.Join(",", names)
